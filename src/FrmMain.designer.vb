@@ -1,0 +1,62 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cnt_schnellzugriffleiste As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_new_formular As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_login As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_formular_organisieren As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_formular_bearbeiten As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_formular_vorschau As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_neue_berichte As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_berichte_bearbeiten As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_formular_delete As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_berichte_als_vorlage As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_berichte_delete As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_berichte_vorschau As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_berichte_drucken As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_formular_drucken As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_datei_drucker As System.Windows.Forms.MenuItem
+    Friend WithEvents PrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_datei_beenden As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem16 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem17 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_stammdaten_doctor As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_stammdaten_patient As System.Windows.Forms.MenuItem
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents Tab_Details As System.Windows.Forms.TabPage
+    Friend WithEvents Tab_Preview As System.Windows.Forms.TabPage
+    Friend WithEvents mnu_berichte_change_status As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_help_info As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_help_content As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_fachbereit_manager As System.Windows.Forms.MenuItem
+    Friend WithEvents tb1_btn_delete As DotNetWidgets.DotNetToolbarButtonItem
+    Friend WithEvents tb1_btn_vorschau As DotNetWidgets.DotNetToolbarButtonItem
+    Friend WithEvents zugriff_imagelist As System.Windows.Forms.ImageList
+    Public WithEvents datagrid As Janus.Windows.GridEX.GridEX
+    Friend WithEvents doctor_icon As System.Windows.Forms.NotifyIcon
+    Public WithEvents patient_icon As System.Windows.Forms.NotifyIcon
+    Friend WithEvents mnu_benutzer_verwaltung As System.Windows.Forms.MenuItem
+    Friend WithEvents lbl_msg As System.Windows.Forms.Label
+    Friend WithEvents fachbereich_icon As System.Windows.Forms.NotifyIcon
+    Friend WithEvents tb_imagelist As System.Windows.Forms.ImageList
+    Friend WithEvents tb1_layout_save As DotNetWidgets.DotNetToolbarButtonItem
+    Friend WithEvents tb1_login As DotNetWidgets.DotNetToolbarButtonItem
+    Friend WithEvents mnu_berichte_einstellungen As System.Windows.Forms.MenuItem
+    Friend WithEvents cmenu_grid As System.Windows.Forms.ContextMenu
+    Friend WithEvents cm_new As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_edit As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_delete As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_preview As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_status_1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_status_2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_status_3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_status_4 As System.Windows.Forms.MenuItem
+    Friend WithEvents menu_datei As System.Windows.Forms.MenuItem
+    Friend WithEvents menu_ansicht As System.Windows.Forms.MenuItem
+
+End Class

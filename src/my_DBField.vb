@@ -1,0 +1,88 @@
+Imports System.ComponentModel
+
+<DefaultProperty("Title")> _
+Public Class my_DBField
+    Private _Width As Single
+    Private _Height As Single
+    Private _Font As System.Drawing.Font
+    Private _ForeColor As System.Drawing.Color
+    Private _BackColor As System.Drawing.Color
+
+    <Description("Objekt Höhe"), [ReadOnly](False), Bindable(False), Browsable(True), DesignOnly(False), DefaultValue("1"), Category("Textfeld Eigenschaften")> _
+    Public Property Height() As String
+        Get
+            Return (_Height * 2.54).ToString("0.00") + " cm"
+        End Get
+        Set(ByVal Value As String)
+            Try
+                HeightAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+            Catch ex As Exception
+                MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Höhe", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Try
+        End Set
+    End Property
+
+    <Bindable(False), Category("Textfeld Eigenschaften"), DesignOnly(False), Description("Objekt Breite"), [ReadOnly](False), Browsable(True), DefaultValue("1")> _
+    Public Property Width() As String
+        Get
+            Return (_Width * 2.54).ToString("0.00") + " cm"
+        End Get
+        Set(ByVal Value As String)
+            Try
+                WidthAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+            Catch ex As Exception
+                MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Breite", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Try
+        End Set
+    End Property
+
+    <Browsable(False), DefaultValue("True"), Category("Datafeld Eigenschaften"), DesignOnly(False), Description("Objekt Height"), Bindable(False), [ReadOnly](False)> _
+    Public Property HeightAsSingle() As Single
+        Get
+            Return _Height
+        End Get
+        Set(ByVal Value As Single)
+            _Height = Value
+        End Set
+    End Property
+
+    <Browsable(False), Bindable(False), Description("Objekt Width"), DefaultValue("0"), DesignOnly(False), [ReadOnly](False), Category("Datafeld Eigenschaften")> _
+    Public Property WidthAsSingle() As Single
+        Get
+            Return _Width
+        End Get
+        Set(ByVal Value As Single)
+            _Width = Value
+        End Set
+    End Property
+
+    <DefaultValue(""), Description("Text Font"), Browsable(False), Category("Datafeld Eigenschaften")> _
+    Public Property Font() As System.Drawing.Font
+        Get
+            Return _Font
+        End Get
+        Set(ByVal Value As System.Drawing.Font)
+            _Font = Value
+        End Set
+    End Property
+
+    <Description("Text farbe"), Category("Datafeld Eigenschaften"), DefaultValue("")> _
+    Public Property ForeColor() As System.Drawing.Color
+        Get
+            Return _ForeColor
+        End Get
+        Set(ByVal Value As System.Drawing.Color)
+            _ForeColor = Value
+        End Set
+    End Property
+
+    <Description("Background farbe"), DefaultValue(""), Category("Datafeld Eigenschaften")> _
+    Public Property BackColor() As System.Drawing.Color
+        Get
+            Return _BackColor
+        End Get
+        Set(ByVal Value As System.Drawing.Color)
+            _BackColor = Value
+        End Set
+    End Property
+End Class

@@ -1,0 +1,62 @@
+Partial Public Class testxml
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnu_close As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_export_xml As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_export_rtf As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_save_partial As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem19 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem23 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem24 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem29 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem33 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem35 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem36 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem39 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem42 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem43 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem46 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem47 As System.Windows.Forms.MenuItem
+    Friend WithEvents CTextMenu As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem51 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem52 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem53 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem54 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem55 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem59 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem61 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_full_copy As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_full_cut As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_InBearbeitung_Knoten As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_Freigegeben_Knoten As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_InBearbeitung_Zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_Freigegeben_Zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_inhalt As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_struktur As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_new_node As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_copy_zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_cut_zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_delete As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_InBearbeitung_Knoten As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_Freigegeben_knoten As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_InBearbeitung_Zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_Freigegeben_Zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_inhalt As System.Windows.Forms.MenuItem
+    Friend WithEvents cm_struktur As System.Windows.Forms.MenuItem
+    Friend WithEvents tcm_copy As System.Windows.Forms.MenuItem
+    Friend WithEvents tcm_cut As System.Windows.Forms.MenuItem
+    Friend WithEvents tcm_paste As System.Windows.Forms.MenuItem
+    Friend WithEvents tcm_select_all As System.Windows.Forms.MenuItem
+    Friend WithEvents tcm_delete As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_spell_check_whole_tree As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_spell_check_markierter_knoten As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_spell_check_markierter_zweig As System.Windows.Forms.MenuItem
+    Friend WithEvents cmn_spell_check_mk As System.Windows.Forms.MenuItem
+    Friend WithEvents cmn_spell_check_mz As System.Windows.Forms.MenuItem
+    Friend WithEvents cmn_spell_check_whole_tree As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+
+End Class
