@@ -602,7 +602,7 @@ Partial Public Class B_Editor_2
     End Sub
 
     '-----
-    Public Sub patch_oledb(ByVal rpt As ActiveReports.ActiveReport)
+    Public Sub patch_oledb(ByVal rpt As DataDynamics.ActiveReports.ActiveReport)
         Dim DataSource As DataDynamics.ActiveReports.DataSources.OleDBDataSource
 
         DataSource = rpt.DataSource

@@ -3,6 +3,7 @@ Imports System.Data.OleDb
 Imports DataDynamics.ActiveReports
 Imports Microsoft.VisualBasic
 Imports Janus.Windows.GridEX.EditControls
+Imports EndUserDesigner.list_of_tables
 
 Partial Public Class B_Editor_2
     Inherits System.Windows.Forms.Form

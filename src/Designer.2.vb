@@ -55,7 +55,7 @@ Partial Public Class Designer
 #End Region
 
 
-    Private Sub StartForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StartForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sql As String
         Dim ctrl As Control
         Dim section As DataDynamics.ActiveReports.Section
@@ -121,7 +121,7 @@ Partial Public Class Designer
 
     End Sub
 
-    Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs)
+    Private Sub PropertyGrid1_PropertyValueChanged(ByVal s As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
         Dim propInfo As PropertyDescriptor
         Dim props As PropertyDescriptorCollection
         Dim newValue As Object
@@ -240,11 +240,11 @@ Partial Public Class Designer
         End Try
     End Sub
 
-    Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem18.Click
         Splitter2.Enabled = Not Splitter2.Enabled
     End Sub
 
-    Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
         Panel1.Visible = Not Panel1.Visible
 
     End Sub

@@ -158,7 +158,7 @@ Partial Public Class Designer
     ''' Syncs each report toolbar button with the designer. Only buttons with a Tag are touched, and
     ''' the Tag must be one of the action names known to getActionFromString.
     ''' </summary>
-    Private Sub Designer1_StatusChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Designer1_StatusChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Designer1.StatusChanged
         For i = 0 To (tlbReport.Buttons.Count - 1)
             Dim toolbutton As New ToolBarButton
             toolbutton = tlbReport.Buttons(i)
@@ -388,7 +388,7 @@ Partial Public Class Designer
     ''' <summary>
     ''' Both toolbars are refreshed before the property grid, each from the same new selection.
     ''' </summary>
-    Private Sub Designer1_SelectionChanged()
+    Private Sub Designer1_SelectionChanged() Handles Designer1.SelectionChanged
         Me.selChangeReportToolbar()
         Me.selChangeLayoutToolbar()
         Me.selChangePropGrid()
@@ -401,7 +401,7 @@ Partial Public Class Designer
     ''' empty selection, another control type or a refused data-bound textbox leaves the grid
     ''' unchanged.
     ''' </summary>
-    Private Sub Designer1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Designer1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Designer1.DoubleClick
         If show_property_form() Then
             set_property(current_control, current_prop)
             PropertyGrid1.SelectedObject = current_prop
@@ -447,7 +447,7 @@ Partial Public Class Designer
 #End Region
 
 #Region "Form Level Event Handlers"
-    Private Sub Designer_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Designer_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim x As Char, y As Integer
         x = Chr(e.KeyCode)
         y = e.KeyCode

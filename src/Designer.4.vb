@@ -238,7 +238,7 @@ Partial Public Class Designer
     End Sub
 
 
-    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
 
@@ -375,7 +375,7 @@ Partial Public Class Designer
     End Function
 
 
-    Private Sub mnu_new_formular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnu_new_formular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_new_formular.Click
         clear_formular()
         Me.Text = "Neues Formular"
     End Sub

@@ -87,7 +87,7 @@ Partial Public Class Designer
 
     End Sub
 
-    Private Sub Designer_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub Designer_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If Designer1.Report.IsDirty Then
             Select Case MsgBox("Möchten Sie die Anderungen im Formular " & WSS.WSF.title & " speichern ?", MsgBoxStyle.YesNoCancel, "Formular Designer")
 
@@ -101,7 +101,7 @@ Partial Public Class Designer
         End If
     End Sub
 
-    Private Sub mnu_export_formular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnu_export_formular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_export_formular.Click
         export_formular()
     End Sub
 
@@ -147,12 +147,12 @@ Partial Public Class Designer
         End Try
     End Sub
 
-    Private Sub MenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem17.Click
         Dim t As New test
         t.ShowDialog()
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         Panel4.Visible = Not Panel4.Visible
         Designer1.Report.Sections(1).Visible = Not Designer1.Report.Sections(1).Visible
 

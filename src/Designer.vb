@@ -8,6 +8,40 @@ Partial Public Class Designer
 
 #Region " Windows Form Designer generated code "
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+        pgrid = New PropertyGrid
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Private cnt As Integer
+    Friend WithEvents ImgLayout As System.Windows.Forms.ImageList
+    Friend WithEvents Imgtoolbox As System.Windows.Forms.ImageList
+    Friend WithEvents ImgReport As System.Windows.Forms.ImageList
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents Splitter2 As System.Windows.Forms.Splitter
+
     ''' <summary>
     ''' Fields declared WithEvents let handlers in this partial class attach through Handles
     ''' clauses. Assigning a new instance to a field moves those handlers onto it, and setting
@@ -81,5 +115,13 @@ Partial Public Class Designer
     Friend WithEvents tbbredo As System.Windows.Forms.ToolBarButton
     Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
 #End Region
+
+    Private Sub mnu_undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_undo.Click
+        executeLayoutAction("Undo")
+    End Sub
+
+    Private Sub mnu_redo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_redo.Click
+        executeLayoutAction("Redo")
+    End Sub
 
 End Class

@@ -14,6 +14,13 @@ Public Class F_DEF_2
 
     Sub New(ByVal control As ARControl, ByVal clone As Object)
         InitializeComponent()
+        Me.ctrl = control
+        With clone
+            Me.Dock = .Dock
+            Me.Name = .name & "_" & Me.ctrl.Name
+            Me.Location = (.Location)
+            Me.Anchor = .Anchor
+        End With
         My_Initialize()
     End Sub
 

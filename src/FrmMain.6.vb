@@ -4,6 +4,7 @@ Imports System.Windows.Forms
 Imports System.Diagnostics
 Imports System.Data.OleDb
 Imports ADODB
+Imports EndUserDesigner.DB_Connection
 
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form

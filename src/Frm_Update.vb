@@ -1,3 +1,4 @@
+Imports EndUserDesigner.cls_update
 Partial Public Class frm_update
 
     Dim details As Boolean

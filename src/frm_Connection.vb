@@ -18,6 +18,7 @@ Imports System.Math
 
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Toc
+Imports EndUserDesigner.DB_Connection
 Imports DataDynamics.ActiveReports.Document
 
 

@@ -40,7 +40,7 @@ Public Class my_container
         'For the Value List of Combobox
         Dim gvi As GridEXValueListItem
         Dim cmb As ComboBox
-        Dim chk As CheckBox
+        Dim chk As System.Windows.Forms.CheckBox
         Dim num_of_fachbereit As Integer
 
         ' LBox is hidden and only holds the department titles. Its order sets the order of the
@@ -89,7 +89,7 @@ Public Class my_container
         Next
 
         For counter As Integer = 0 To num_of_fachbereit
-            chk = New CheckBox
+            chk = New System.Windows.Forms.CheckBox
             chk.Name = "checkbox"
             cmb = New ComboBox
             cmb.Name = "combobox"
@@ -162,8 +162,8 @@ Public Class my_container
                         ' checkbox, so chk still holds that combo's checkbox when the combo is
                         ' reached.
                         For Each [ctrl] As Control In Me.CC.Controls
-                            If TypeOf ([ctrl]) Is CheckBox Then
-                                chk = CType([ctrl], CheckBox)
+                            If TypeOf ([ctrl]) Is System.Windows.Forms.CheckBox Then
+                                chk = CType([ctrl], System.Windows.Forms.CheckBox)
                                 If fach_bereits.ContainsKey(chk.Text) Then
                                     chk.Checked = True
                                     ' One department with a saved entry is enough to switch the

@@ -397,6 +397,7 @@ Partial Public Class testxml
 
 	Private Sub btn_code_search_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_code_search.Click
 		search_code(TreeView1, txt_code.Text, ht)
+		txt_code.Modified = False
 	End Sub
 
 	Private Sub mnu_delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_delete.Click
