@@ -230,6 +230,7 @@ Partial Public Class FrmMain
         ' and datagrid, added first, fills whatever space the other docked controls leave.
         ' Reordering this array changes the layout.
         Me.Controls.AddRange(New Control() {datagrid, lbl_msg, splitter1, TreeView1, splitter2, ButtonBar1, StatusBar1, Panel1, tb1})
+        For Each c As Control In New Control() {datagrid, lbl_msg, splitter1, TreeView1, splitter2, ButtonBar1, StatusBar1, Panel1, tb1} : c.SendToBack() : Next
     End Sub
 
     Private Sub update_janusgrid(ByVal dbconnection As Object, ByVal sql As Object, ByVal grid As Object)

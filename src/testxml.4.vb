@@ -674,7 +674,7 @@ Partial Public Class testxml
         TreeView1.BeginUpdate()
         ' A clone is kept in sn before the node is removed from the tree.
         sn = CType(TreeView1.SelectedNode.Clone, TreeNode)
-        TreeView1.Nodes.Remove(TreeView1.SelectedNode)
+        TreeView1.SelectedNode.Remove()
         TreeView1.EndUpdate()
 
         'savestate

@@ -33,9 +33,9 @@ Partial Public Class testxml
 		dei = TempHash.GetEnumerator
 		Do While dei.MoveNext
 			deh = dei.Current
-			' TreeNodeCollection.Remove detaches the node from its own parent, so selected nodes
+			' Remove detaches each node from its own parent, so selected nodes
 			' at any depth are removed, each together with its subtree.
-			TreeView1.Nodes.Remove(deh.Value)
+			deh.Value.Remove()
 		Loop
 		TempHash.Clear()
 		TreeView1.EndUpdate()

@@ -590,7 +590,7 @@ Namespace Global.DataDynamics.ActiveReports.Design
             If fd Is Nothing OrElse sec Is Nothing OrElse y < 0 Then Exit Sub
             Snapshot()
             Dim t As New TextBox
-            t.Name = UniqueName(fd.Field)
+            t.Name = If(FindControl(fd.Field) Is Nothing, fd.Field, UniqueName(fd.Field))
             t.DataField = fd.Field
             t.Text = fd.Field
             t.Left = Snap(x, True)
@@ -992,6 +992,8 @@ Namespace Global.DataDynamics.ActiveReports.Design
         Private WithEvents _designer As Designer
         Private _filling As Boolean
         Private _fields As TreeNode
+        Private _drag As TreeNode
+        Private _dragAt As Point
 
         Public Sub New()
             HideSelection = False
@@ -1069,10 +1071,19 @@ Namespace Global.DataDynamics.ActiveReports.Design
             End Try
         End Sub
 
-        Protected Overrides Sub OnItemDrag(ByVal e As ItemDragEventArgs)
-            MyBase.OnItemDrag(e)
-            Dim fd As FieldDrop = TryCast(CType(e.Item, TreeNode).Tag, FieldDrop)
-            If fd IsNot Nothing Then DoDragDrop(New DataObject(GetType(FieldDrop).FullName, fd), DragDropEffects.Copy)
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            Dim n As TreeNode = GetNodeAt(e.Location)
+            _drag = If(n IsNot Nothing AndAlso TypeOf n.Tag Is FieldDrop, n, Nothing)
+            _dragAt = e.Location
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            If _drag Is Nothing OrElse e.Button <> MouseButtons.Left OrElse Math.Abs(e.X - _dragAt.X) + Math.Abs(e.Y - _dragAt.Y) < 5 Then Exit Sub
+            Dim fd As FieldDrop = CType(_drag.Tag, FieldDrop)
+            _drag = Nothing
+            DoDragDrop(New DataObject(GetType(FieldDrop).FullName, fd), DragDropEffects.Copy)
         End Sub
     End Class
 
