@@ -322,7 +322,7 @@ Namespace Global.DataDynamics.ActiveReports.Design
                 g.Restore(state)
                 top = area.Bottom
             Next
-            For Each c As ARControl In SelectedControls()
+            For Each c As ARControl In SelectedControls().FindAll(Function(x) x.Parent IsNot Nothing)
                 Dim r As Rectangle = ControlRect(c)
                 Using p As New Pen(SystemColors.Highlight)
                     g.DrawRectangle(p, r)
@@ -532,6 +532,11 @@ Namespace Global.DataDynamics.ActiveReports.Design
                 Changed()
             End If
             _mode = 0
+        End Sub
+
+        Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
+            MyBase.OnMouseEnter(e)
+            Invalidate()
         End Sub
 
         Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
@@ -1030,8 +1035,12 @@ Namespace Global.DataDynamics.ActiveReports.Design
             ShowSelection()
         End Sub
 
-        Private Sub ShowSelection() Handles _designer.SelectionChanged
-            If _designer Is Nothing OrElse _designer.Selection.Count = 0 Then Exit Sub
+        Private Sub OnSelectionChanged() Handles _designer.SelectionChanged
+            If Not ShowSelection() Then Fill()
+        End Sub
+
+        Private Function ShowSelection() As Boolean
+            If _designer Is Nothing OrElse _designer.Selection.Count = 0 Then Return True
             Dim target As Object = _designer.Selection(_designer.Selection.Count - 1)
             For Each sn As TreeNode In Nodes
                 For Each n As TreeNode In If(sn.Tag Is target, New TreeNode() {sn}, sn.Nodes.Cast(Of TreeNode).ToArray)
@@ -1039,11 +1048,12 @@ Namespace Global.DataDynamics.ActiveReports.Design
                         _filling = True
                         SelectedNode = n
                         _filling = False
-                        Exit Sub
+                        Return True
                     End If
                 Next
             Next
-        End Sub
+            Return False
+        End Function
 
         Protected Overrides Sub OnAfterSelect(ByVal e As TreeViewEventArgs)
             MyBase.OnAfterSelect(e)

@@ -133,7 +133,7 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
             End Get
             Set(ByVal value As Integer)
                 Dim n As Integer = _viewer.PageCount
-                _page = If(n = 0, Math.Max(0, value), Math.Max(1, Math.Min(n, value)))
+                _page = If(n = 0, 0, Math.Max(1, Math.Min(n, value)))
                 _viewer.RefreshView()
             End Set
         End Property
@@ -234,6 +234,12 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
             End Get
         End Property
 
+        Private ReadOnly Property Shown As Integer
+            Get
+                Return Math.Max(0, Math.Min(PageCount, _rv.CurrentPage) - 1)
+            End Get
+        End Property
+
         Private Function PageSize(ByVal pg As Global.DataDynamics.ActiveReports.Document.Page) As Size
             Return New Size(CInt(pg.Width * Dpi * _rv.Zoom), CInt(pg.Height * Dpi * _rv.Zoom))
         End Function
@@ -242,8 +248,8 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
             If _zoomLabel Is Nothing Then Exit Sub
             _zoomLabel.Caption = CInt(_rv.Zoom * 100) & "%"
             _pageLabel.Caption = _rv.CurrentPage & " / " & PageCount
-            If PageCount > 0 AndAlso _rv.CurrentPage > 0 Then
-                Dim sz As Size = PageSize(_doc.Pages(_rv.CurrentPage - 1))
+            If PageCount > 0 Then
+                Dim sz As Size = PageSize(_doc.Pages(Shown))
                 _area.AutoScrollMinSize = If(_multi, Size.Empty, New Size(sz.Width + 2 * Gap, sz.Height + 2 * Gap))
             Else
                 _area.AutoScrollMinSize = Size.Empty
@@ -252,10 +258,10 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
         End Sub
 
         Private Sub PaintPages(ByVal sender As Object, ByVal e As PaintEventArgs)
-            If PageCount = 0 OrElse _rv.CurrentPage < 1 Then Exit Sub
+            If PageCount = 0 Then Exit Sub
             Dim g As Graphics = e.Graphics
             If Not _multi Then
-                Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(_rv.CurrentPage - 1)
+                Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(Shown)
                 Dim sz As Size = PageSize(pg)
                 Dim x As Integer = Math.Max(Gap, (_area.ClientSize.Width - sz.Width) \ 2) + _area.AutoScrollPosition.X
                 DrawPage(g, pg, New Rectangle(x, Gap + _area.AutoScrollPosition.Y, sz.Width, sz.Height))
@@ -264,7 +270,7 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
             Dim cols As Integer = Math.Max(1, _rv.MultiplePageCols), rows As Integer = Math.Max(1, _rv.MultiplePageRows)
             Dim cw As Integer = (_area.ClientSize.Width - Gap) \ cols, ch As Integer = (_area.ClientSize.Height - Gap) \ rows
             For i As Integer = 0 To cols * rows - 1
-                Dim n As Integer = _rv.CurrentPage - 1 + i
+                Dim n As Integer = Shown + i
                 If n >= PageCount Then Exit For
                 Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(n)
                 Dim k As Single = Math.Min((cw - Gap) / pg.Width, (ch - Gap) / pg.Height)
@@ -301,7 +307,7 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
                         Using dlg As New PageSetupDialog With {.Document = _doc.Printer, .EnableMetric = True}
                             dlg.ShowDialog(Me)
                         End Using
-                    Case 2 : If PageCount > 0 Then Clipboard.SetImage(PageImage(_doc.Pages(_rv.CurrentPage - 1)))
+                    Case 2 : If PageCount > 0 Then Clipboard.SetImage(PageImage(_doc.Pages(Shown)))
                     Case 4
                         Dim text As String = InputBox("Suchen nach:", "Suchen")
                         Dim page As Integer
@@ -309,7 +315,7 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
                         If _doc.Find(text, page) Then _rv.CurrentPage = page + 1 Else MsgBox("""" & text & """ wurde nicht gefunden.", MsgBoxStyle.Information, "Suchen")
                     Case 6, 7
                         If PageCount = 0 Then Exit Sub
-                        Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(_rv.CurrentPage - 1)
+                        Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(Shown)
                         Dim fw As Single = (_area.ClientSize.Width - 2 * Gap - SystemInformation.VerticalScrollBarWidth) / (pg.Width * Dpi)
                         _rv.Zoom = If(tool.BuiltIn = 6, fw, Math.Min(fw, (_area.ClientSize.Height - 2 * Gap) / (pg.Height * Dpi)))
                     Case 9 : _rv.Zoom = _rv.Zoom / 1.25F

@@ -15,6 +15,7 @@ Namespace Global.Microsoft.Office.Interop.Word
 
     <ProgId("Word.Application")> _
     Public Class Application
+        Friend Shared Running As Application
         Public Visible As Boolean
         Public WindowState As WdWindowState
         Public Top As Integer
@@ -25,6 +26,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         Public Sub New()
             Documents = New Documents(Me)
             Dialogs = New Dialogs(Me)
+            Running = Me
         End Sub
 
         Public ReadOnly Property Version() As String
@@ -46,6 +48,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         Public Sub Quit(Optional ByVal SaveChanges As Object = Nothing)
             Documents.Items.Clear()
             Visible = False
+            If Running Is Me Then Running = Nothing
         End Sub
     End Class
 
@@ -179,6 +182,7 @@ Namespace Global.Microsoft.Office.Interop.Word
                 Return mDoc.Text.Substring(mStart, mEnd - mStart)
             End Get
             Set(ByVal value As String)
+                value = Paragraphs(value)
                 If mEnd = mDoc.Text.Length AndAlso mStart = 0 Then
                     mEnd -= 1
                     If value.EndsWith(vbCr) Then value = value.Substring(0, value.Length - 1)
@@ -189,15 +193,34 @@ Namespace Global.Microsoft.Office.Interop.Word
             End Set
         End Property
 
+        Private Shared Function Paragraphs(ByVal s As String) As String
+            Return s.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
+        End Function
+
         Public Sub InsertBefore(ByVal Text As String)
+            Text = Paragraphs(Text)
             mDoc.Text = mDoc.Text.Insert(mStart, Text)
             mEnd += Text.Length
             mDoc.Saved = False
         End Sub
 
         Public Sub Copy()
-            Clipboard.SetText(Text)
+            Clipboard.SetText(Text.Replace(vbCr, vbCrLf))
         End Sub
     End Class
+
+End Namespace
+
+Namespace Global
+
+    Public Module RunningObjectTable
+        Public Function GetObject(Optional ByVal PathName As String = Nothing, Optional ByVal [Class] As String = Nothing) As Object
+            If PathName = "" AndAlso String.Compare([Class], "Word.Application", True) = 0 _
+               AndAlso Microsoft.Office.Interop.Word.Application.Running IsNot Nothing Then
+                Return Microsoft.Office.Interop.Word.Application.Running
+            End If
+            Return Interaction.GetObject(PathName, [Class])
+        End Function
+    End Module
 
 End Namespace
