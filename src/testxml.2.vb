@@ -8,7 +8,11 @@ Partial Public Class testxml
 #Region " Auswahl "
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         If e.Node Is Nothing Then Exit Sub
+        'Strg/Umschalt erweitern die Auswahl nur beim Klicken, nicht bei Strg+N, Suche usw.
+        Dim s As Integer = status
+        If e.Action <> TreeViewAction.ByMouse Then status = 1
         handle_selection(e.Node)
+        status = s
         node_text.Text = e.Node.Text
         txt_code.Text = CStr(e.Node.Tag)
         check_structure.Checked = Not e.Node.NodeFont Is Nothing AndAlso e.Node.NodeFont.Bold

@@ -647,8 +647,10 @@ Namespace Global.DataDynamics.ActiveReports.Design
         End Function
 
         Private Function LayoutBytes() As Byte()
+            Dim dirty As Boolean = _report.IsDirty
             Using ms As New MemoryStream
                 _report.SaveLayout(ms)
+                _report.IsDirty = dirty
                 Return ms.ToArray
             End Using
         End Function

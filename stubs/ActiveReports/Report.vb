@@ -334,6 +334,7 @@ Namespace Global.DataDynamics.ActiveReports
             Using w As XmlWriter = XmlWriter.Create(stream, settings)
                 x.Save(w)
             End Using
+            IsDirty = False
         End Sub
 
         Public Sub LoadLayout(ByVal fileName As String)

@@ -270,7 +270,7 @@ Namespace Global.DataDynamics.ActiveReports.Viewer
             Dim cols As Integer = Math.Max(1, _rv.MultiplePageCols), rows As Integer = Math.Max(1, _rv.MultiplePageRows)
             Dim cw As Integer = (_area.ClientSize.Width - Gap) \ cols, ch As Integer = (_area.ClientSize.Height - Gap) \ rows
             For i As Integer = 0 To cols * rows - 1
-                Dim n As Integer = Shown + i
+                Dim n As Integer = Shown - Shown Mod (cols * rows) + i
                 If n >= PageCount Then Exit For
                 Dim pg As Global.DataDynamics.ActiveReports.Document.Page = _doc.Pages(n)
                 Dim k As Single = Math.Min((cw - Gap) / pg.Width, (ch - Gap) / pg.Height)
