@@ -598,6 +598,7 @@ Partial Public Class B_Editor_2
         pan_right.Dock = DockStyle.Right
 
         MyPanel2.Controls.AddRange(New Control() {pan_left, pan_left_top, Splitter1, pan_right})
+        For Each c As Control In New Control() {pan_left, pan_left_top, Splitter1, pan_right} : c.SendToBack() : Next
 
     End Sub
 
@@ -731,9 +732,7 @@ Partial Public Class B_Editor_2
 
             sql.Length = 0
             sql.Append("select distinct beh from t_fieldef where rep_table = '" & rpt_table & "'")
-            sql.Append(" AND field_name = '" & control.name & "'")
-            ' This lookup matches field_name against the full generated AR_ name. The snippet
-            ' lookup further down matches only the trailing part.
+            sql.Append(" AND field_name = '" & Mid(control.name, control.name.LastIndexOf("_") + 2) & "'")
             rptfield.s_BEH = db_functions.one_shot_query(sql.ToString, False)
 
             ' Add throws on a duplicate key. The exception ends this field's setup in the Catch

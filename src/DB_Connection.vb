@@ -58,7 +58,7 @@ Public Class DB_Connection
             Quit = False
             Dim openFileDialog1 As New OpenFileDialog
             openFileDialog1.Title = "Datenbank auswählen"
-            openFileDialog1.Filter = "Access Datenbanken (*.mdb)|*.mdb"
+            openFileDialog1.Filter = "Access Datenbanken (*.mdb)|*.mdb;*.MDB"
             openFileDialog1.FileName = WSS.AccessDB
             openFileDialog1.RestoreDirectory = True
             If openFileDialog1.ShowDialog = DialogResult.OK Then

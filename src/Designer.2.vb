@@ -235,6 +235,7 @@ Partial Public Class Designer
                     prop.WidthAsSingle = myshape.Width
                     prop.HeightAsSingle = myshape.Height
             End Select
+            PropertyGrid1.Refresh()
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: Objekt Eigenschaften lesen")
         End Try

@@ -568,10 +568,10 @@ Partial Public Class FrmMain
             ' A right-click does not change a TreeView's selection by itself. Selecting the node
             ' here makes the context menu act on the clicked node.
             selected_node = TreeView1.GetNodeAt(e.X, e.Y)
-            Application.DoEvents()
             If selected_node IsNot Nothing Then
                 TreeView1.SelectedNode = selected_node
             End If
+            Application.DoEvents()
         End If
     End Sub
 

@@ -413,7 +413,7 @@ Partial Public Class FrmMain
         Dim user_temp As String
         ' Entries equal to this machine's name are skipped, so only other workstations are
         ' reported.
-        Dim user As String = Environment.GetEnvironmentVariable("COMPUTERNAME")
+        Dim user As String = Environment.MachineName
 
         Try
             Dim cnADO As New ADODB.Connection

@@ -64,7 +64,7 @@ Partial Public Class frm_update
     ''' Activated fires every time the form regains focus, so first_time limits the update to one
     ''' run.
     ''' </summary>
-    Private Sub frm_update_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frm_update_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         If first_time = False Then Exit Sub
         first_time = False
         do_update()
@@ -76,7 +76,7 @@ Partial Public Class frm_update
         msg = "Der Update war nicht erfolgreich." & Chr(13) _
         & "Drucken Sie die Taste 'Details' für mehrere Informationen."
 
-        If UPD.version_db < UPD.version_update Then
+        If Val(UPD.version_db) < Val(UPD.version_update) Then
             Me.Cursor = Cursors.WaitCursor
             do_update_structure()
             Me.Cursor = Cursors.Default
@@ -91,7 +91,7 @@ Partial Public Class frm_update
             Exit Function
         End If
 
-        If UPD.content_db < UPD.content_update Then
+        If Val(UPD.content_db) < Val(UPD.content_update) Then
 
             Me.Cursor = Cursors.WaitCursor
             do_update_content()

@@ -272,6 +272,7 @@ Module WSS
             ' If another process holds the marker file open, Kill throws and the result is True.
             ' Otherwise a leftover marker is deleted and the result is False.
             If Dir(Updating_File_Name) = "" Then Return False
+            If Not File_Can_Be_Locked(Updating_File_Name) Then Return True
             Kill(Updating_File_Name)
             Return False
         Catch

@@ -48,7 +48,7 @@ Public Class cls_update
             get_info_versions()
             ' An update is offered when either the content version or the schema version of the
             ' update database is ahead of the local one.
-            If WSS.UPD.content_update > WSS.UPD.content_db Or WSS.UPD.version_update > WSS.UPD.version_db Then
+            If Val(WSS.UPD.content_update) > Val(WSS.UPD.content_db) Or Val(WSS.UPD.version_update) > Val(WSS.UPD.version_db) Then
                 If WSS.Update_Possible = False Then
                     msg = "Ein Datenbank Aktualisierung ist notwendig." & vbCr
                     msg = msg & "Die Datenbank wird aber von einer anderen" & vbCr

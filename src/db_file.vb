@@ -18,7 +18,7 @@ Public Class db_file
             Dim fs As New FileStream(fileout, FileMode.Open, FileAccess.Read)
             Dim Reader_ProfileBinary As BinaryReader
             Dim Bin1() As Byte
-            ReDim Bin1(fs.Length)
+            ReDim Bin1(fs.Length - 1)
             fs.Read(Bin1, 0, CInt(fs.Length))
             fs.Close()
             ' Datei in Text wandeln - Bin1 ->S
@@ -66,7 +66,7 @@ Public Class db_file
             Dim fs As New FileStream(fileout, FileMode.Open, FileAccess.Read)
             Dim Reader_ProfileBinary As BinaryReader
             Dim Bin1() As Byte
-            ReDim Bin1(fs.Length)
+            ReDim Bin1(fs.Length - 1)
             fs.Read(Bin1, 0, CInt(fs.Length))
             fs.Close()
             ' Datei in Text wandeln - Bin1 ->S
@@ -130,7 +130,7 @@ Public Class db_file
             Dim enc As Object
             Dim readarray1 As Byte()
             enc = New UnicodeEncoding()
-            readarray1 = enc.GetBytes(Bin_str)
+            readarray1 = enc.GetBytes(Bin_str.TrimEnd(ChrW(&HFFFD)))
             ' FileMode.Create overwrites any file already at fileout.
             Dim fs1 As New FileStream(fileout, FileMode.Create, FileAccess.Write)
             fs1.Write(readarray1, 0, CInt(readarray1.Length))

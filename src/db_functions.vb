@@ -269,7 +269,7 @@ Module db_functions
 	Public Function Print_Formular(ByVal flag1 As Boolean, ByVal flag2 As Boolean)
 		Dim rpt As New ActiveReport
 
-		load_formular_from_DB(WSS.WSC.f_id, rpt)
+		load_formular_from_DB(WSS.WSF.f_id, rpt)
 		patch_oledb(rpt)
 		set_extra_field(rpt)
 		If WSS.demo_version = True Then rpt.Watermark = WSS.Img_Watermark
@@ -1287,7 +1287,7 @@ Module db_functions
 			Dim el As XmlElement = xmldoc.DocumentElement
 			' When the document element has no text attribute, it is treated as a wrapper and its
 			' first child becomes the root.
-			If IsNothing(el.Attributes.Item("text")) Then
+			If IsNothing(el.Attributes("text")) Then
 				el = el.FirstChild
 			End If
 			DisplayXmlNode(el, tr.Nodes, hash)
@@ -1392,14 +1392,14 @@ Module db_functions
 			Dim nodeText As String
 			Dim title As String
 			Dim str_bereich As String
-			If Not IsNothing(xmlnode.Attributes.Item("text")) Then
-				nodeText = xmlnode.Attributes.Item("text").Value
+			If Not IsNothing(xmlnode.Attributes("text")) Then
+				nodeText = xmlnode.Attributes("text").Value
 			End If
-			If Not IsNothing(xmlnode.Attributes.Item("title")) Then
-				title = xmlnode.Attributes.Item("title").Value
+			If Not IsNothing(xmlnode.Attributes("title")) Then
+				title = xmlnode.Attributes("title").Value
 			End If
-			If Not IsNothing(xmlnode.Attributes.Item("bereich")) Then
-				str_bereich = xmlnode.Attributes.Item("bereich").Value
+			If Not IsNothing(xmlnode.Attributes("bereich")) Then
+				str_bereich = xmlnode.Attributes("bereich").Value
 			End If
 
 			' The text attribute is used when it is present. Otherwise the node is shown bold with
@@ -1421,23 +1421,23 @@ Module db_functions
 			If testo <> "" Then
 				newchild = nodes.Add(testo)
 				newchild.NodeFont = New Font("Arial", newchild.TreeView.Font.Size, FontStyle.Regular)
-				If Not IsNothing(xmlnode.Attributes.Item("bold")) Then
+				If Not IsNothing(xmlnode.Attributes("bold")) Then
 					' The attribute string "True" or "False", as written by Scan_Node, is
 					' converted to Boolean here. Any other value throws and is reported by the
 					' Catch below.
-					bold = xmlnode.Attributes.Item("bold").Value
+					bold = xmlnode.Attributes("bold").Value
 				End If
 				If bold = True Then
 					newchild.NodeFont = New Font("Arial", newchild.TreeView.Font.Size, FontStyle.Bold)
 					bold = False
 				End If
-				If Not IsNothing(xmlnode.Attributes.Item("icon")) Then
-					newchild.ImageIndex = xmlnode.Attributes.Item("icon").Value
+				If Not IsNothing(xmlnode.Attributes("icon")) Then
+					newchild.ImageIndex = xmlnode.Attributes("icon").Value
 					newchild.SelectedImageIndex = newchild.ImageIndex
 
 				End If
-				If Not IsNothing(xmlnode.Attributes.Item("status")) Then
-					Dim r_flag As String = xmlnode.Attributes.Item("status").Value
+				If Not IsNothing(xmlnode.Attributes("status")) Then
+					Dim r_flag As String = xmlnode.Attributes("status").Value
 					' Both the colour names and the numeric codes written by Scan_Node are
 					' accepted, so older and newer files load the same way.
 					Select Case r_flag
@@ -1452,8 +1452,8 @@ Module db_functions
 							save_color_to_hashtable(newchild, "2", hash)
 					End Select
 				End If
-				If Not IsNothing(xmlnode.Attributes.Item("code")) Then
-					Dim ddd As String = xmlnode.Attributes.Item("code").Value
+				If Not IsNothing(xmlnode.Attributes("code")) Then
+					Dim ddd As String = xmlnode.Attributes("code").Value
 					save_code_to_hashtable(newchild, ddd, hash)
 				End If
 				Select Case xmlnode.NodeType

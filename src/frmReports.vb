@@ -1,5 +1,5 @@
 Public Class ButtonBarTextBox
-    Inherits TextBoxEx
+    Inherits TextBox
 
     Private m_SaveText As String
 
@@ -109,7 +109,7 @@ Public Class ButtonBarBase
             m_TextBox = New ButtonBarTextBox(m_MouseButton.Text)
 
             m_TextBox.MaxLength = MaxTextLength
-            m_TextBox.SetParent(Handle)
+            Controls.Add(m_TextBox)
             ' Rounds the measured width and adds 4 pixels of margin, e.g. 55.3 becomes 56 + 4
             ' = 60.
             m_TextBox.Width = CInt(sz_string.Width + 0.5) + 4

@@ -2,6 +2,7 @@ Imports System.ComponentModel
 
 <DefaultProperty("Title")> _
 Public Class my_Checkbox
+    Private _hText, _wText As String
     Private _Text As String
     Private _Width As Single
     Private _Height As Single
@@ -12,11 +13,12 @@ Public Class my_Checkbox
     <Description("Objekt Höhe"), Bindable(False), [ReadOnly](False), Category("Textfeld Eigenschaften"), Browsable(True), DesignOnly(False), DefaultValue("1")> _
     Public Property Height() As String
         Get
-            Return (_Height * 2.54).ToString("0.00") + " cm"
+            Return If(_hText, (_Height * 2.54).ToString("0.00") + " cm")
         End Get
         Set(ByVal Value As String)
             Try
                 HeightAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                _hText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Höhe", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
@@ -26,11 +28,12 @@ Public Class my_Checkbox
     <Browsable(True), DesignOnly(False), [ReadOnly](False), Description("Objekt Breite"), Category("Textfeld Eigenschaften"), DefaultValue("1"), Bindable(False)> _
     Public Property Width() As String
         Get
-            Return (_Width * 2.54).ToString("0.00") + " cm"
+            Return If(_wText, (_Width * 2.54).ToString("0.00") + " cm")
         End Get
         Set(ByVal Value As String)
             Try
                 WidthAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                _wText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Breite", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try

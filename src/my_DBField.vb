@@ -2,6 +2,7 @@ Imports System.ComponentModel
 
 <DefaultProperty("Title")> _
 Public Class my_DBField
+    Private _hText, _wText As String
     Private _Width As Single
     Private _Height As Single
     Private _Font As System.Drawing.Font
@@ -11,11 +12,12 @@ Public Class my_DBField
     <Description("Objekt Höhe"), [ReadOnly](False), Bindable(False), Browsable(True), DesignOnly(False), DefaultValue("1"), Category("Textfeld Eigenschaften")> _
     Public Property Height() As String
         Get
-            Return (_Height * 2.54).ToString("0.00") + " cm"
+            Return If(_hText, (_Height * 2.54).ToString("0.00") + " cm")
         End Get
         Set(ByVal Value As String)
             Try
                 HeightAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                _hText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Höhe", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
@@ -25,11 +27,12 @@ Public Class my_DBField
     <Bindable(False), Category("Textfeld Eigenschaften"), DesignOnly(False), Description("Objekt Breite"), [ReadOnly](False), Browsable(True), DefaultValue("1")> _
     Public Property Width() As String
         Get
-            Return (_Width * 2.54).ToString("0.00") + " cm"
+            Return If(_wText, (_Width * 2.54).ToString("0.00") + " cm")
         End Get
         Set(ByVal Value As String)
             Try
                 WidthAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                _wText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Breite", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try

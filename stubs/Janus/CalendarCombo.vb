@@ -32,6 +32,7 @@ Namespace Global.Janus.Windows.CalendarCombo
             m_box.BorderStyle = BorderStyle.None
             Controls.Add(m_box)
             m_calendar.MaxSelectionCount = 1
+            m_calendar.Font = New Font(m_calendar.Font.FontFamily, 8)
             m_today.Text = "Today"
             m_none.Text = "None"
             Size = New Size(120, 20)

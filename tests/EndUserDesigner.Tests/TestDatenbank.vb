@@ -15,9 +15,14 @@ Public Module TestDatenbank
             p.StandardInput.Close()
             p.WaitForExit()
         End Using
+        WSS.AppPath = ordner
         WSS.AccessDB = datei
         WSS.UpdateDB = Path.Combine(ordner, "UPDATE.MDB")
         WSS.New_Connection(True)
         Return datei
+    End Function
+
+    Public Function Aufruf(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return obj.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(obj, args)
     End Function
 End Module

@@ -1,0 +1,170 @@
+Imports System.Reflection
+
+Public Class StammdatenTests
+    Implements IDisposable
+    Private Meldungen As New List(Of String)
+    Private WithEvents uhr As New Timer With {.Interval = 100}
+
+    Public Sub New()
+        Neue_Datenbank()
+        uhr.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        uhr.Dispose()
+    End Sub
+
+    ' Notes and closes every message box that opens while a test runs.
+    Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            If f.GetType().Name = "MessageBoxForm" Then
+                Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub Rufe(ByVal obj As Object, ByVal name As String, ParamArray ByVal args() As Object)
+        obj.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(obj, args)
+    End Sub
+
+    Private Function Neuer_Autor() As Integer
+        Dim b As New Frm_Benutzer With {.neue = True}
+        b.Show()
+        b.radio_schreibkraft.Checked = True
+        Assert.False(b.check_berichte_freigeben.Checked)
+        b.radio_autor.Checked = True
+        b.txt_kurzname.Text = "mueller" : b.txt_name.Text = "Dr. Mueller"
+        b.txt_kennwort.Text = "geheim" : b.txt_kennwort_2.Text = "geheim"
+        Assert.False(b.check_standard.Enabled)
+        b.btn_ok.PerformClick()
+        Return CInt(one_shot_query("select ID from T_BENUTZER where kurzname = 'mueller'"))
+    End Function
+
+    Private Function Angemeldet(ByVal id As Integer) As FrmMain
+        Dim m As New FrmMain
+        BEN.ID = id
+        Rufe(m, "init_benutzer")
+        Return m
+    End Function
+
+    <Fact> Public Sub Empfaenger_anlegen_und_bearbeiten_mit_Typ()
+        Dim f As New frm_doctors With {.neu = True}
+        f.stammdaten_Load(Nothing, Nothing)
+        f.txt_name.Text = "Schmidt" : f.txt_telefon.Text = "030 1"
+        f.cmb_typ.SelectedIndex = 2
+        f.cmd_ok_Click(Nothing, Nothing)
+        Dim id As Integer = CInt(one_shot_query("select ID from T_DOCTORS where name = 'Schmidt' and aktiv = 1"))
+        Assert.Equal("Sonstige", one_shot_query("select T_DESCTYP.DESCRIPTION from T_DOCTORS LEFT JOIN T_DESCTYP ON T_DOCTORS.TYP_ID = T_DESCTYP.ID where T_DOCTORS.ID = " & id))
+        Dim g As New frm_doctors With {.id = id, .neu = False}
+        g.stammdaten_Load(Nothing, Nothing)
+        Assert.Equal(2, g.cmb_typ.SelectedIndex)
+        g.txt_ort.Text = "Berlin"
+        g.cmd_ok_Click(Nothing, Nothing)
+        Assert.Equal("Berlin|030 1", one_shot_query("select ort || '|' || tel from T_DOCTORS where ID = " & id))
+    End Sub
+
+    <Fact> Public Sub Empfaenger_ohne_Name_oder_Telefon_wird_nicht_gespeichert()
+        Dim f As New frm_doctors With {.neu = True}
+        f.stammdaten_Load(Nothing, Nothing)
+        f.txt_telefon.Text = "030 1"
+        f.cmd_ok_Click(Nothing, Nothing)
+        f.txt_name.Text = "Schmidt" : f.txt_telefon.Text = " "
+        f.cmd_ok_Click(Nothing, Nothing)
+        Assert.Equal(New String() {"Feld Name ist leer", "Feld Telefon ist leer"}, Meldungen.ToArray())
+        Assert.Equal("1", one_shot_query("select count(*) from T_DOCTORS"))
+    End Sub
+
+    <Fact> Public Sub Geloeschter_Patient_kommt_bei_Neueingabe_zurueck()
+        For Each geburt As Date In New Date() {New Date(1985, 3, 12), Nothing}
+            Dim ids As New List(Of String)
+            For i As Integer = 1 To 2
+                Dim p As New frm_patients With {.neu = True}
+                p.stammdaten_Load(Nothing, Nothing)
+                p.txt_name.Text = "Berg" : p.txt_vorname.Text = "Lisa" : p.txt_telefon.Text = "0511"
+                p.calendar.Value = geburt
+                p.cmd_ok_Click(Nothing, Nothing)
+                ids.Add(one_shot_query("select ID from T_PATIENTS where name = 'Berg' and aktiv = 1"))
+                sql_cmd("update T_PATIENTS set aktiv = 0 where id = " & ids(i - 1))
+            Next
+            Assert.Equal(ids(0), ids(1))
+            Assert.Equal("1", one_shot_query("select count(*) from T_PATIENTS where name = 'Berg' and " & If(geburt = Nothing, "datum IS NULL", "datum = cdate('12.03.1985')")))
+        Next
+        Assert.Empty(Meldungen)
+    End Sub
+
+    <Fact> Public Sub Fachbereich_anlegen_und_bearbeiten()
+        Dim f As New frm_fachbereich With {.neu = True}
+        f.txt_title.Text = "Kardiologie" : f.txt_desc.Text = "Herz"
+        f.cmd_ok_Click(Nothing, Nothing)
+        Dim id As Integer = CInt(one_shot_query("select ID from T_FACHBEREIT where title = 'Kardiologie'"))
+        Dim g As New frm_fachbereich With {.id = id, .neu = False}
+        g.stammdaten_Load(Nothing, Nothing)
+        g.txt_desc.Text = "Herz und Kreislauf"
+        g.cmd_ok_Click(Nothing, Nothing)
+        Assert.Equal("Herz und Kreislauf", one_shot_query("select description from T_FACHBEREIT where ID = " & id))
+    End Sub
+
+    <Fact> Public Sub Autor_anlegen_mit_Voreinstellung_und_Standard_Schnellzugriff()
+        Dim id As Integer = Neuer_Autor()
+        Assert.Equal("geheim|1|1|1|0|0|0|2|0", one_shot_query("select kennwort || '|' || art || '|' || bs || '|' || bf || '|' || fb || '|' || tb || '|' || bv || '|' || ba || '|' || stan_ben from T_BENUTZER where ID = " & id))
+        Assert.Equal("7", one_shot_query("select count(*) from T_SETTINGS where userid = " & id))
+    End Sub
+
+    <Fact> Public Sub Anmelden_nur_mit_richtigem_Kennwort_und_Menues_nach_Rechten()
+        Dim id As Integer = Neuer_Autor()
+        Dim l As New Login
+        l.Show()
+        BEN.ID = 0
+        l.txt_kurzname.Text = "mueller" : l.txt_kennwort.Text = "falsch"
+        l.btn_login.PerformClick()
+        Assert.Equal(0, BEN.ID)
+        Assert.Equal("Kurzname oder Kennwort falsch", Meldungen.Single())
+        l.txt_kennwort.Text = "geheim"
+        l.btn_login.PerformClick()
+        Assert.Equal(id, BEN.ID)
+        Dim m As FrmMain = Angemeldet(id)
+        Assert.False(m.mnu_benutzer_verwaltung.Enabled Or m.mnu_berichte_einstellungen.Enabled)
+        Assert.Equal("Benutzer: mueller (Dr. Mueller)", m.StatusBar1.Text)
+        m = Angemeldet(1)
+        Assert.True(m.mnu_benutzer_verwaltung.Enabled And m.mnu_berichte_einstellungen.Enabled)
+    End Sub
+
+    <Fact> Public Sub Schnellzugriff_bleibt_je_Benutzer_nach_Neustart_und_springt_zum_Knoten()
+        Dim id As Integer = Neuer_Autor()
+        Dim m As FrmMain = Angemeldet(id)
+        m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Mitarbeiter").Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Dr. Mueller")
+        m.cnt_schnellzugriffleiste.PerformClick()
+        m.save_settings()
+        Dim items = Angemeldet(id).ButtonBar1.Groups("main").Items
+        Assert.Equal("Mitarbeiter\Dr. Mueller", items(7).Tag)
+        Assert.Equal(7, Angemeldet(1).ButtonBar1.Groups("main").Items.Count)
+        m = Angemeldet(id)
+        m.TreeView1.SelectedNode = m.TreeView1.Nodes(0)
+        m.ButtonBar1.GetType().GetField("m_MouseButton", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m.ButtonBar1, m.ButtonBar1.Groups("main").Items(7))
+        m.ButtonBar1.menOpen.PerformClick()
+        Assert.Equal("Mitarbeiter\Dr. Mueller", m.TreeView1.SelectedNode.FullPath)
+    End Sub
+
+    <Fact> Public Sub Verknuepfung_umbenennen_und_entfernen_bleibt_nach_Neustart()
+        Dim id As Integer = Neuer_Autor()
+        Dim m As FrmMain = Angemeldet(id)
+        Dim bar As ButtonBarBase = m.ButtonBar1
+        Dim f As New Form
+        f.Controls.Add(bar)
+        f.Show()
+        Dim maus As FieldInfo = bar.GetType().GetField("m_MouseButton", BindingFlags.NonPublic Or BindingFlags.Instance)
+        maus.SetValue(bar, bar.Groups("main").Items(0))
+        bar.menRemove.PerformClick()
+        maus.SetValue(bar, bar.Groups("main").Items(0))
+        bar.menRename.PerformClick()
+        Dim box As ButtonBarTextBox = bar.Controls.OfType(Of ButtonBarTextBox)().Single()
+        box.Text = "Alle Berichte"
+        Rufe(box, "ProcessDialogKey", Keys.Tab)
+        m.save_settings()
+        Dim items = Angemeldet(id).ButtonBar1.Groups("main").Items
+        Assert.Equal(6, items.Count)
+        Assert.Equal("Alle Berichte", items(0).Text)
+        Assert.Equal("Berichte", items(0).Tag)
+    End Sub
+End Class
