@@ -5,7 +5,7 @@ APP="/usr/share/Starke Berichte"
 mkdir -p "$APP/DB" "$APP/config" "$APP/Reports" "$APP/TB"
 [ -f "$APP/DB/DATABASE.MDB" ] || sqlite3 "$APP/DB/DATABASE.MDB" < src/DB/schema.sql
 dotnet build src/EndUserDesigner.vbproj
-export MONO_IOMAP=all LANG=de_DE.UTF-8 COMPUTERNAME=${COMPUTERNAME:-$(hostname)}
+export MONO_IOMAP=all LANG=de_DE.UTF-8
 if [ -n "$DISPLAY" ]; then
   mono src/bin/Debug/net48/EndUserDesigner.exe
 else

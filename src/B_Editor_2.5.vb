@@ -214,7 +214,7 @@ Partial Public Class B_Editor_2
         Me.btn_list_patient.Enabled = True
     End Sub
 
-    Private Sub B_Editor_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub B_Editor_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If Splitter1.Tag = 0 Then 'falls nicht verwendet, in die Mitte
             ' A Tag of 0 means the splitter was never moved by hand. Width 1001 gives 500.5,
             ' stored as 500.
