@@ -221,6 +221,11 @@ Namespace Global
             End If
             Return Interaction.GetObject(PathName, [Class])
         End Function
+
+        Public Function CreateObject(ByVal ProgId As String, Optional ByVal ServerName As String = "") As Object
+            If String.Compare(ProgId, "Word.Application", True) = 0 Then Return New Microsoft.Office.Interop.Word.Application
+            Return Interaction.CreateObject(ProgId, ServerName)
+        End Function
     End Module
 
 End Namespace
