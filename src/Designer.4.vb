@@ -297,7 +297,7 @@ Partial Public Class Designer
             sec.CanShrink = False
             sec.CanGrow = True
         Next
-        If rep_file <> "" Then
+        If WSS.WSF.f_id > 0 Then
             save_layout()
             Me.Close()
         Else

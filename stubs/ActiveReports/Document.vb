@@ -313,7 +313,8 @@ Namespace Global.DataDynamics.ActiveReports.Document
             MyBase.OnPrintPage(e)
             If _next <= _last Then
                 Dim pg As Page = _doc.Pages(_next)
-                Dim b As New RectangleF(-e.PageSettings.HardMarginX, -e.PageSettings.HardMarginY, pg.Width * 100, pg.Height * 100)
+                e.Graphics.PageUnit = GraphicsUnit.Point
+                Dim b As New RectangleF(-e.PageSettings.HardMarginX * 0.72F, -e.PageSettings.HardMarginY * 0.72F, pg.Width * 72, pg.Height * 72)
                 pg.Draw(e.Graphics, b)
             End If
             _next += 1

@@ -120,6 +120,15 @@ Public Class FormularTests
         Assert.Equal("0", one_shot_query("select count(TextBox3) from BERICHT_" & WSS.WSF.f_id))
     End Sub
 
+    <Fact> Public Sub Speichern_und_Schliessen_nach_Speichern_legt_keine_Kopie_an()
+        Dim d As Designer = Designer_fuer(0, "Brief")
+        Detail(d).Add(New AR.Label With {.Name = "Label1", .Text = "Hallo"})
+        Aufruf(d, "mnuSave_Click", Nothing, EventArgs.Empty)
+        Aufruf(d, "mnu_save_and_exit_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("1", one_shot_query("select count(*) from T_FORMULAR where title = 'Brief'"))
+        Assert.False(d.Designer1.Report.IsDirty)
+    End Sub
+
     <Fact> Public Sub Speichern_unter_neuem_Titel()
         Dim id As Integer = Neues_Formular()
         Dim d As Designer = Designer_fuer(id, "Befund")
