@@ -130,6 +130,15 @@ Public Class StammdatenTests
         Assert.True(m.mnu_benutzer_verwaltung.Enabled And m.mnu_berichte_einstellungen.Enabled)
     End Sub
 
+    <Fact> Public Sub Symbolleiste_Loeschen_erreicht_ihre_Aktion()
+        Dim m As FrmMain = Angemeldet(1)
+        m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Mitarbeiter")
+        Rufe(m, "handle_treeview")
+        Dim loeschen = m.tb1.Buttons.Cast(Of DotNetWidgets.DotNetToolbarButtonItem)().Single(Function(b) b.ImageIndex = 2)
+        m.tb1.PerformButtonClick(loeschen)
+        Assert.Equal("Der Benutzer ""Administrator"" darf nicht gelöscht werden.", String.Join("|", Meldungen))
+    End Sub
+
     <Fact> Public Sub Schnellzugriff_bleibt_je_Benutzer_nach_Neustart_und_springt_zum_Knoten()
         Dim id As Integer = Neuer_Autor()
         Dim m As FrmMain = Angemeldet(id)
