@@ -47,6 +47,7 @@ Partial Public Class testxml
 
         'initialisiere hash von textbausteine
         ht.Add("void", "void")
+        If TreeView1.Nodes.Count > 0 Then TreeView1.SelectedNode = TreeView1.Nodes(0)
         Me.Width = 800
         Me.Height = 600
         Me.Text = "Textbaustein: " & WSS.TXB.name

@@ -349,14 +349,14 @@ Partial Public Class testxml
 		End If
 		rtb.AppendText("Textbaustein: " & TXB.name)
 
-		rtb.AppendText(vbCr)
-		rtb.AppendText(vbCr)
+		rtb.AppendText(vbCrLf)
+		rtb.AppendText(vbCrLf)
 
 		Dim stn As TreeNode
 		For Each stn In TV.Nodes
 			get_txt(stn)
 		Next
-		rtb.AppendText(vbCr)
+		rtb.AppendText(vbCrLf)
 		rtb.SaveFile(SFD.FileName)
 	End Sub
 	Private Sub get_txt(ByVal node As TreeNode)
@@ -375,7 +375,7 @@ Partial Public Class testxml
 		Dim rn As String = numbers.ToString
 		numbers.Length = 0
 		numbers.Append(rn)
-		numbers.Append(" " & node.Text & vbCr)
+		numbers.Append(" " & node.Text & vbCrLf)
 		' gehe auf kindknoten
 		rtb.AppendText(numbers.ToString)
 		Dim ttn As TreeNode

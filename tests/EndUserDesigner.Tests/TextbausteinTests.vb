@@ -64,4 +64,64 @@ Public Class TextbausteinTests
         Aufruf(f, "do_cut")
         Assert.Equal(1, f.TreeView1.Nodes(0).Nodes.Count)
     End Sub
+
+    <Fact> Public Sub Neuer_Baustein_ueber_txb_choice_behaelt_seine_Zuordnung()
+        WSS.TXB = New TXB_info : WSS.TXB.neue = True
+        Dim c As New txb_choice
+        c.Show()
+        c.txt_name.Text = "Thorax"
+        c.form_group.SetItemChecked(0, True)
+        c.fach_group.SetItemChecked(0, True)
+        c.btn_ok.PerformClick()
+        Assert.True(WSS.TXB.created)
+        Aufruf(f, "do_save")
+        Assert.Equal(",1,|,1,", one_shot_query("select ZUO_FORM || '|' || ZUO_FACH from T_ZUORDNUNG where ID = " & WSS.TXB.ID))
+        Dim d As New txb_choice
+        d.Show()
+        Assert.Equal("Thorax", d.txt_name.Text)
+        Assert.True(d.form_group.GetItemChecked(0) And d.fach_group.GetItemChecked(0))
+    End Sub
+
+    <Fact> Public Sub Loeschen_setzt_Status_minus_1_und_nimmt_den_Baustein_aus_der_Liste()
+        Aufruf(f, "do_save")
+        Dim m As New FrmMain
+        BEN.ID = 1 : Aufruf(m, "init_benutzer")
+        m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Textbausteine")
+        Aufruf(m, "handle_treeview")
+        Assert.Equal(1, m.datagrid.RecordCount)
+        Mit_Dialog(Sub() m.textbaustein_delete(), Sub(d) d.DialogResult = DialogResult.Yes)
+        Assert.Equal("-1", one_shot_query("select status_id from T_TXB where ID = " & WSS.TXB.ID))
+        Assert.Equal(0, m.datagrid.RecordCount)
+    End Sub
+
+    <Fact> Public Sub Importieren_haengt_einen_gespeicherten_Baustein_als_Zweig_an()
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(0)
+        Aufruf(f, "set_selected_node_status", "1")
+        WSS.TXB.description = ""
+        Aufruf(f, "do_save")
+        Dim id As Integer = WSS.TXB.ID
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0)
+        Mit_Dialog(Sub() f.mnu_insert_file.PerformClick(), Sub(d)
+                                                                 If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
+                                                             End Sub)
+        Dim zweig As TreeNode = f.TreeView1.Nodes(0).Nodes(2)
+        Assert.Equal("Befund", zweig.Text)
+        Assert.Equal("Herz unauffällig", zweig.Nodes(0).Text)
+        Assert.True(f.ht.Contains(zweig.Nodes(0)))
+        Assert.Equal(id, WSS.TXB.ID)
+    End Sub
+
+    ' Runs an action while a timer hands every form it opens to antwort.
+    Private Shared Sub Mit_Dialog(ByVal aktion As Action, ByVal antwort As Action(Of Form))
+        Dim vorher As New ArrayList(Application.OpenForms)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub(s, e)
+                               For Each d As Form In New ArrayList(Application.OpenForms)
+                                   If Not vorher.Contains(d) Then antwort(d)
+                               Next
+                           End Sub
+        t.Start()
+        aktion()
+        t.Stop()
+    End Sub
 End Class
