@@ -1,5 +1,3 @@
-Imports System.Collections.Generic
-Imports System.Linq
 Imports System.Xml
 Imports DataDynamics.ActiveReports
 
@@ -212,38 +210,16 @@ Public Class BerichtTests
     <Fact> Public Sub R1_Demoversion_sperrt_ab_50_Berichten()
         sql_cmd("UPDATE T_BCOUNTER SET BERICHTE = 50")
         Dim haupt As New FrmMain
-        Dim gesehen As List(Of String) = Mit_Dialogen(Sub() haupt.GetType().GetMethod("Call_Report_Editor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(haupt, New Object() {True}))
+        Dim gesehen As List(Of String) = Mit_Dialogen(Sub() Aufruf(haupt, "Call_Report_Editor", True))
         haupt.Dispose()
-        Assert.Contains(gesehen, Function(x) x.StartsWith("Frm_Lizenzierung"))
-        Assert.DoesNotContain(gesehen, Function(x) x.StartsWith("B_Editor_2"))
+        Assert.Contains("Frm_Lizenzierung", gesehen)
+        Assert.DoesNotContain("B_Editor_2", gesehen)
     End Sub
 
     <Fact> Public Sub E6_Text_Korrektur_mit_Word()
         Dim ed As B_Editor_2 = Editor(True, False, "Lunge frei")
-        Dim gesehen As List(Of String) = Mit_Dialogen(AddressOf ed.text_korrektur)
+        Assert.Equal(New String() {"Korrektur beendet"}, Mit_Dialogen(AddressOf ed.text_korrektur))
         Assert.Equal("Lunge frei", ed.current_usercontrol.richtext.Text)
-        Assert.DoesNotContain(gesehen, Function(x) x.Contains("Rechtschreibprüfung"))
-        Assert.NotEmpty(gesehen)
         ed.Dispose()
-    End Sub
-
-    ''' <summary>Runs an action and closes every dialog it opens, noting "type|caption" of each.</summary>
-    Private Shared Function Mit_Dialogen(ByVal aktion As Action) As List(Of String)
-        Dim gesehen As New List(Of String)
-        Dim vorher As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub(s, e) Schliessen(gesehen, vorher)
-        t.Start()
-        aktion()
-        t.Stop()
-        Return gesehen
-    End Function
-
-    Private Shared Sub Schliessen(ByVal gesehen As List(Of String), ByVal vorher As List(Of Form))
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If TypeOf f Is FrmMain OrElse vorher.Contains(f) Then Continue For
-            gesehen.Add(f.GetType().Name & "|" & f.Text)
-            f.Close()
-        Next
     End Sub
 End Class

@@ -1,11 +1,7 @@
-Imports System.Reflection
 Imports AR = DataDynamics.ActiveReports
 
 Public Class FormularTests
-    Implements IDisposable
-    Private Meldungen As New List(Of String)
-    Private Eingabe As String
-    Private WithEvents uhr As New Timer With {.Interval = 100}
+    Private Meldungen As List(Of String)
 
     Public Sub New()
         Neue_Datenbank()
@@ -13,25 +9,21 @@ Public Class FormularTests
         WSS.BEN.FB = True
         AddNew_Generic_Record("T_FACHBEREIT", New ArrayList From {2, "Kardiologie", "Herz"})
         AddNew_Generic_Record("T_TXB", New ArrayList From {5, "Befund Herz", "", 1, 1, 1, 1, "", Now})
-        uhr.Start()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        uhr.Dispose()
-    End Sub
+    ' Saves through the menu handler menue; returns the messages.
+    Private Function Speichern(ByVal d As Designer, Optional ByVal menue As String = "mnuSave_Click", Optional ByVal antwort As Action(Of Form) = Nothing) As List(Of String)
+        Return Mit_Dialogen(Sub() Aufruf(d, menue, Nothing, EventArgs.Empty), antwort)
+    End Function
 
-    ' Notes and closes every message box; answers an input box with Eingabe.
-    Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
-        For Each f As Form In New ArrayList(Application.OpenForms)
-            If f.GetType().Name = "MessageBoxForm" Then
-                Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                f.Close()
-            ElseIf f.GetType() Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then
-                f.Controls.OfType(Of TextBox)().Single().Text = Eingabe
-                f.AcceptButton.PerformClick()
-            End If
-        Next
-    End Sub
+    ' Answers an input box with text; closes message boxes.
+    Private Shared Function Eingabe(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   If f.GetType() IsNot GetType(Form) Then f.Close() : Return
+                   f.Controls.OfType(Of TextBox)().Single().Text = text
+                   f.AcceptButton.PerformClick()
+               End Sub
+    End Function
 
     Private Function Designer_fuer(ByVal f_id As Integer, ByVal titel As String) As Designer
         WSS.WSF = New F_info With {.f_id = f_id, .title = titel, .group_id = 1, .author_id = 1}
@@ -59,7 +51,7 @@ Public Class FormularTests
         zeile.Cells("check").Value = True
         zeile.Cells("TXB").Value = "5"
         f.cmd_ok.PerformClick()
-        Aufruf(d, "mnuSave_Click", Nothing, EventArgs.Empty)
+        Meldungen = Speichern(d)
         d.Dispose()
         Return WSS.WSF.f_id
     End Function
@@ -104,7 +96,7 @@ Public Class FormularTests
         Dim id As Integer = Neues_Formular()
         Dim d As Designer = Designer_fuer(id, "Befund")
         Detail(d).Add(New AR.TextBox With {.Name = "TextBox2", .Text = "TextBox2"})
-        Aufruf(d, "mnuSave_Click", Nothing, EventArgs.Empty)
+        Speichern(d)
         d.Dispose()
         Assert.Equal(id, WSS.WSF.f_id)
         Assert.Equal("0", one_shot_query("select count(TextBox2) from BERICHT_" & id))
@@ -112,9 +104,8 @@ Public Class FormularTests
         d = Designer_fuer(id, "Befund")
         WSS.WSF.version = 1
         Detail(d).Add(New AR.TextBox With {.Name = "TextBox3", .Text = "TextBox3"})
-        Aufruf(d, "mnuSave_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("Formular Befund gespeichert als Version 2", Speichern(d).Last())
         d.Dispose()
-        Assert.Equal("Formular Befund gespeichert als Version 2", Meldungen.Last())
         Assert.Equal("0", one_shot_query("select aktiv from T_FORMULAR where F_ID = " & id))
         Assert.Equal("2|1|1", one_shot_query("select version || '|' || aktiv || '|' || (select count(*) from T_FIELDEF where rep_table = 'BERICHT_" & WSS.WSF.f_id & "') from T_FORMULAR where F_ID = " & WSS.WSF.f_id))
         Assert.Equal("0", one_shot_query("select count(TextBox3) from BERICHT_" & WSS.WSF.f_id))
@@ -123,8 +114,8 @@ Public Class FormularTests
     <Fact> Public Sub Speichern_und_Schliessen_nach_Speichern_legt_keine_Kopie_an()
         Dim d As Designer = Designer_fuer(0, "Brief")
         Detail(d).Add(New AR.Label With {.Name = "Label1", .Text = "Hallo"})
-        Aufruf(d, "mnuSave_Click", Nothing, EventArgs.Empty)
-        Aufruf(d, "mnu_save_and_exit_Click", Nothing, EventArgs.Empty)
+        Speichern(d)
+        Speichern(d, "mnu_save_and_exit_Click")
         Assert.Equal("1", one_shot_query("select count(*) from T_FORMULAR where title = 'Brief'"))
         Assert.False(d.Designer1.Report.IsDirty)
     End Sub
@@ -132,8 +123,7 @@ Public Class FormularTests
     <Fact> Public Sub Speichern_unter_neuem_Titel()
         Dim id As Integer = Neues_Formular()
         Dim d As Designer = Designer_fuer(id, "Befund")
-        Eingabe = "Befund Kopie"
-        Aufruf(d, "mnuSaveAs_Click", Nothing, EventArgs.Empty)
+        Speichern(d, "mnuSaveAs_Click", Eingabe("Befund Kopie"))
         d.Dispose()
         Assert.NotEqual(id, WSS.WSF.f_id)
         Assert.Equal("Befund Kopie|1", one_shot_query("select title || '|' || aktiv from T_FORMULAR where F_ID = " & WSS.WSF.f_id))
@@ -144,8 +134,7 @@ Public Class FormularTests
         Dim id As Integer = Neues_Formular()
         AddNew_Generic_Record("T_CROSS", New ArrayList From {1, "Bericht", Now, 0, 1, 1, 1, 1, id, "", 1, 1, ""})
         Dim m As New FrmMain
-        Assert.Equal(0, m.do_delete_formular("Befund", id))
-        Assert.Contains("wird noch in Berichten verwendet", Meldungen.Last())
+        Assert.Contains("wird noch in Berichten verwendet", Mit_Dialogen(Sub() Assert.Equal(0, m.do_delete_formular("Befund", id))).Last())
         Assert.Equal("1", one_shot_query("select aktiv from T_FORMULAR where F_ID = " & id))
         sql_cmd("update T_CROSS set status = -1 where ID = 1", False)
         Assert.Equal(1, m.do_delete_formular("Befund", id))
@@ -167,10 +156,8 @@ Public Class FormularTests
         Dim id As Integer = Neues_Formular()
         Dim g As New frm_groups
         g.Show()
-        Eingabe = "Kardio"
-        g.btn_new.PerformClick()
-        Eingabe = "Kardiologie"
-        g.brn_edit.PerformClick()
+        Mit_Dialogen(AddressOf g.btn_new.PerformClick, Eingabe("Kardio"))
+        Mit_Dialogen(AddressOf g.brn_edit.PerformClick, Eingabe("Kardiologie"))
         Assert.Equal("Kardiologie", one_shot_query("select desc_group from T_DESCGROUP where ID = 2"))
         Dim o As New frm_organisieren
         o.Show()
@@ -179,7 +166,6 @@ Public Class FormularTests
         o.btn_move_to.PerformClick()
         Assert.Equal("2", one_shot_query("select group_id from T_FORMULAR where F_ID = " & id))
         g.datagrid.MoveLast()
-        g.btn_delete.PerformClick()
-        Assert.Contains("Sie enthält ein oder mehrere Berichte", Meldungen.Last())
+        Assert.Contains("Sie enthält ein oder mehrere Berichte", Mit_Dialogen(AddressOf g.btn_delete.PerformClick).Last())
     End Sub
 End Class

@@ -1,31 +1,8 @@
 Imports System.Reflection
 
 Public Class StammdatenTests
-    Implements IDisposable
-    Private Meldungen As New List(Of String)
-    Private WithEvents uhr As New Timer With {.Interval = 100}
-
     Public Sub New()
         Neue_Datenbank()
-        uhr.Start()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        uhr.Dispose()
-    End Sub
-
-    ' Notes and closes every message box that opens while a test runs.
-    Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
-        For Each f As Form In New ArrayList(Application.OpenForms)
-            If f.GetType().Name = "MessageBoxForm" Then
-                Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                f.Close()
-            End If
-        Next
-    End Sub
-
-    Private Shared Sub Rufe(ByVal obj As Object, ByVal name As String, ParamArray ByVal args() As Object)
-        obj.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(obj, args)
     End Sub
 
     Private Function Neuer_Autor() As Integer
@@ -44,7 +21,7 @@ Public Class StammdatenTests
     Private Function Angemeldet(ByVal id As Integer) As FrmMain
         Dim m As New FrmMain
         BEN.ID = id
-        Rufe(m, "init_benutzer")
+        Aufruf(m, "init_benutzer")
         Return m
     End Function
 
@@ -68,10 +45,9 @@ Public Class StammdatenTests
         Dim f As New frm_doctors With {.neu = True}
         f.stammdaten_Load(Nothing, Nothing)
         f.txt_telefon.Text = "030 1"
-        f.cmd_ok_Click(Nothing, Nothing)
+        Assert.Equal(New String() {"Feld Name ist leer"}, Mit_Dialogen(Sub() f.cmd_ok_Click(Nothing, Nothing)))
         f.txt_name.Text = "Schmidt" : f.txt_telefon.Text = " "
-        f.cmd_ok_Click(Nothing, Nothing)
-        Assert.Equal(New String() {"Feld Name ist leer", "Feld Telefon ist leer"}, Meldungen.ToArray())
+        Assert.Equal(New String() {"Feld Telefon ist leer"}, Mit_Dialogen(Sub() f.cmd_ok_Click(Nothing, Nothing)))
         Assert.Equal("1", one_shot_query("select count(*) from T_DOCTORS"))
     End Sub
 
@@ -83,14 +59,13 @@ Public Class StammdatenTests
                 p.stammdaten_Load(Nothing, Nothing)
                 p.txt_name.Text = "Berg" : p.txt_vorname.Text = "Lisa" : p.txt_telefon.Text = "0511"
                 p.calendar.Value = geburt
-                p.cmd_ok_Click(Nothing, Nothing)
+                Assert.Empty(Mit_Dialogen(Sub() p.cmd_ok_Click(Nothing, Nothing)))
                 ids.Add(one_shot_query("select ID from T_PATIENTS where name = 'Berg' and aktiv = 1"))
                 sql_cmd("update T_PATIENTS set aktiv = 0 where id = " & ids(i - 1))
             Next
             Assert.Equal(ids(0), ids(1))
             Assert.Equal("1", one_shot_query("select count(*) from T_PATIENTS where name = 'Berg' and " & If(geburt = Nothing, "datum IS NULL", "datum = cdate('12.03.1985')")))
         Next
-        Assert.Empty(Meldungen)
     End Sub
 
     <Fact> Public Sub Fachbereich_anlegen_und_bearbeiten()
@@ -117,9 +92,8 @@ Public Class StammdatenTests
         l.Show()
         BEN.ID = 0
         l.txt_kurzname.Text = "mueller" : l.txt_kennwort.Text = "falsch"
-        l.btn_login.PerformClick()
+        Assert.Equal("Kurzname oder Kennwort falsch", Mit_Dialogen(AddressOf l.btn_login.PerformClick).Single())
         Assert.Equal(0, BEN.ID)
-        Assert.Equal("Kurzname oder Kennwort falsch", Meldungen.Single())
         l.txt_kennwort.Text = "geheim"
         l.btn_login.PerformClick()
         Assert.Equal(id, BEN.ID)
@@ -133,10 +107,9 @@ Public Class StammdatenTests
     <Fact> Public Sub Symbolleiste_Loeschen_erreicht_ihre_Aktion()
         Dim m As FrmMain = Angemeldet(1)
         m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Mitarbeiter")
-        Rufe(m, "handle_treeview")
+        Aufruf(m, "handle_treeview")
         Dim loeschen = m.tb1.Buttons.Cast(Of DotNetWidgets.DotNetToolbarButtonItem)().Single(Function(b) b.ImageIndex = 2)
-        m.tb1.PerformButtonClick(loeschen)
-        Assert.Equal("Der Benutzer ""Administrator"" darf nicht gelöscht werden.", String.Join("|", Meldungen))
+        Assert.Equal("Der Benutzer ""Administrator"" darf nicht gelöscht werden.", String.Join("|", Mit_Dialogen(Sub() m.tb1.PerformButtonClick(loeschen))))
     End Sub
 
     <Fact> Public Sub Schnellzugriff_bleibt_je_Benutzer_nach_Neustart_und_springt_zum_Knoten()
@@ -169,7 +142,7 @@ Public Class StammdatenTests
         bar.menRename.PerformClick()
         Dim box As ButtonBarTextBox = bar.Controls.OfType(Of ButtonBarTextBox)().Single()
         box.Text = "Alle Berichte"
-        Rufe(box, "ProcessDialogKey", Keys.Tab)
+        Aufruf(box, "ProcessDialogKey", Keys.Tab)
         m.save_settings()
         Dim items = Angemeldet(id).ButtonBar1.Groups("main").Items
         Assert.Equal(6, items.Count)

@@ -25,4 +25,30 @@ Public Module TestDatenbank
     Public Function Aufruf(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(obj, args)
     End Function
+
+    ' Runs aktion while a timer takes every modal dialog: notes a message box's text, then hands the dialog
+    ' to antwort or else closes it (noting the type of any other dialog). Returns the notes.
+    Public Function Mit_Dialogen(ByVal aktion As Action, Optional ByVal antwort As Action(Of Form) = Nothing) As List(Of String)
+        Dim gesehen As New List(Of String)
+        Dim uhr As New Timer With {.Interval = 100}
+        AddHandler uhr.Tick, Sub()
+                                 For Each f As Form In New ArrayList(Application.OpenForms)
+                                     If Not f.Modal Then Continue For
+                                     Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                     If text IsNot Nothing Then
+                                         gesehen.Add(text.GetValue(f))
+                                     ElseIf antwort Is Nothing Then
+                                         gesehen.Add(f.GetType().Name)
+                                     End If
+                                     If antwort Is Nothing Then f.Close() Else antwort(f)
+                                 Next
+                             End Sub
+        uhr.Start()
+        Try
+            aktion()
+        Finally
+            uhr.Dispose()
+        End Try
+        Return gesehen
+    End Function
 End Module

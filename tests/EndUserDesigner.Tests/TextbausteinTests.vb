@@ -89,7 +89,7 @@ Public Class TextbausteinTests
         m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Textbausteine")
         Aufruf(m, "handle_treeview")
         Assert.Equal(1, m.datagrid.RecordCount)
-        Mit_Dialog(Sub() m.textbaustein_delete(), Sub(d) d.DialogResult = DialogResult.Yes)
+        Mit_Dialogen(AddressOf m.textbaustein_delete, Sub(d) d.DialogResult = DialogResult.Yes)
         Assert.Equal("-1", one_shot_query("select status_id from T_TXB where ID = " & WSS.TXB.ID))
         Assert.Equal(0, m.datagrid.RecordCount)
     End Sub
@@ -101,27 +101,13 @@ Public Class TextbausteinTests
         Aufruf(f, "do_save")
         Dim id As Integer = WSS.TXB.ID
         f.TreeView1.SelectedNode = f.TreeView1.Nodes(0)
-        Mit_Dialog(Sub() f.mnu_insert_file.PerformClick(), Sub(d)
-                                                                 If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
-                                                             End Sub)
+        Mit_Dialogen(AddressOf f.mnu_insert_file.PerformClick, Sub(d)
+                                                                   If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
+                                                               End Sub)
         Dim zweig As TreeNode = f.TreeView1.Nodes(0).Nodes(2)
         Assert.Equal("Befund", zweig.Text)
         Assert.Equal("Herz unauffällig", zweig.Nodes(0).Text)
         Assert.True(f.ht.Contains(zweig.Nodes(0)))
         Assert.Equal(id, WSS.TXB.ID)
-    End Sub
-
-    ' Runs an action while a timer hands every form it opens to antwort.
-    Private Shared Sub Mit_Dialog(ByVal aktion As Action, ByVal antwort As Action(Of Form))
-        Dim vorher As New ArrayList(Application.OpenForms)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub(s, e)
-                               For Each d As Form In New ArrayList(Application.OpenForms)
-                                   If Not vorher.Contains(d) Then antwort(d)
-                               Next
-                           End Sub
-        t.Start()
-        aktion()
-        t.Stop()
     End Sub
 End Class

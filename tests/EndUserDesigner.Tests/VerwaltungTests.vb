@@ -1,44 +1,28 @@
 Imports System.Reflection
 
 Public Class VerwaltungTests
-    Implements IDisposable
     Private ordner As String = Path.GetDirectoryName(Neue_Datenbank())
-    Private Meldungen As New List(Of String)
-    Private Antwort As String
-    Private uhr As New Timer With {.Interval = 100}
-
-    ' Answers the dialogs that open while the timer runs: a file dialog gets Antwort as file name,
-    ' a program dialog gets its button with the caption Antwort pressed, message boxes are noted and closed.
-    Private Sub Antworten(ByVal text As String)
-        Antwort = text
-        AddHandler uhr.Tick, AddressOf Uhr_Tick
-        uhr.Start()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        uhr.Dispose()
-    End Sub
 
     Private Shared Function Feld(ByVal obj As Object, ByVal typ As Type, ByVal name As String) As Object
         Return typ.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
     End Function
 
-    Private Sub Uhr_Tick(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In New ArrayList(Application.OpenForms)
-            If f.GetType().Name = "MessageBoxForm" Then
-                Meldungen.Add(Feld(f, f.GetType(), "msgbox_text"))
-                f.Close()
-            ElseIf f.GetType().Name = "DialogForm" Then
-                Dim dlg As Object = Feld(f, f.GetType(), "owner")
-                CType(Feld(dlg, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = Antwort
-                CType(Feld(dlg, GetType(FileDialog), "openSaveButton"), Button).PerformClick()
-            ElseIf f.Modal Then
-                For Each c As Control In f.Controls
-                    If TypeOf c Is Button AndAlso Antwort <> "" AndAlso c.Text = Antwort Then CType(c, Button).PerformClick()
-                Next
-            End If
-        Next
-    End Sub
+    ' Gives a file dialog text as file name, presses the button captioned text in a program dialog, closes message boxes.
+    Private Shared Function Antwort(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   If f.GetType().Name = "MessageBoxForm" Then
+                       f.Close()
+                   ElseIf f.GetType().Name = "DialogForm" Then
+                       Dim dlg As Object = Feld(f, f.GetType(), "owner")
+                       CType(Feld(dlg, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = text
+                       CType(Feld(dlg, GetType(FileDialog), "openSaveButton"), Button).PerformClick()
+                   Else
+                       For Each c As Control In f.Controls
+                           If TypeOf c Is Button AndAlso text <> "" AndAlso c.Text = text Then CType(c, Button).PerformClick()
+                       Next
+                   End If
+               End Sub
+    End Function
 
     Private Shared Sub Sqlite(ByVal datei As String, ByVal sql As String)
         Dim psi As New ProcessStartInfo("sqlite3", """" & datei & """")
@@ -57,15 +41,12 @@ Public Class VerwaltungTests
     End Sub
 
     <Fact> Public Sub Start_ohne_Lizenz_laeuft_als_Demo()
-        Antworten("")
         Dim frm As New FrmMain
-        frm.Show()
-        Assert.Empty(Meldungen)
+        Assert.Empty(Mit_Dialogen(AddressOf frm.Show, Antwort("")))
         Assert.True(WSS.demo_version)
         Assert.Equal(1, BEN.ID)
         Assert.True(frm.TreeView1.Visible)
-        frm.Close()
-        Assert.Empty(Meldungen)
+        Assert.Empty(Mit_Dialogen(AddressOf frm.Close, Antwort("")))
     End Sub
 
     <Fact> Public Sub Fehlende_Datenbank_wird_mit_Standard_wiederhergestellt()
@@ -73,8 +54,7 @@ Public Class VerwaltungTests
         Directory.CreateDirectory(Path.Combine(ordner, "config"))
         File.Copy(WSS.AccessDB, Path.Combine(ordner, "DB", "DATABASE.MDB"))
         File.WriteAllText(Path.Combine(ordner, "config", "datenbank.txt"), Path.Combine(ordner, "FEHLT.MDB") & vbCrLf)
-        Antworten("&Standard wiederherstellen")
-        Assert.True(DB_Connection.First_Connection())
+        Mit_Dialogen(Sub() Assert.True(DB_Connection.First_Connection()), Antwort("&Standard wiederherstellen"))
         Assert.False(DB_Connection.Quit)
         Assert.Equal(ordner & "\DB\DATABASE.MDB", WSS.AccessDB)
         Assert.False(File.Exists(Path.Combine(ordner, "config", "datenbank.txt")))
@@ -85,8 +65,7 @@ Public Class VerwaltungTests
         Directory.CreateDirectory(Path.Combine(ordner, "config"))
         Dim andere As String = Path.Combine(ordner, "ANDERE.MDB")
         File.Copy(WSS.AccessDB, andere)
-        Antworten(andere)
-        Assert.True(DB_Connection.Choose_Database())
+        Mit_Dialogen(Sub() Assert.True(DB_Connection.Choose_Database()), Antwort(andere))
         WSS.AccessDB = Nothing
         Assert.True(DB_Connection.First_Connection())
         Assert.Equal(andere, WSS.AccessDB)
@@ -94,13 +73,12 @@ Public Class VerwaltungTests
 
     <Fact> Public Sub Sicherung_und_Wiederherstellung_bringen_geloeschten_Patienten_zurueck()
         Dim frm As New FrmMain
-        Antworten(Path.Combine(ordner, "sicherung.zip"))
-        Aufruf(frm, "mnu_db_backup_Click", Nothing, EventArgs.Empty)
+        Dim zip As Action(Of Form) = Antwort(Path.Combine(ordner, "sicherung.zip"))
+        Assert.Equal(New String() {"Die Sicherung wurde erfolgreich durchgeführt."}, Mit_Dialogen(Sub() Aufruf(frm, "mnu_db_backup_Click", Nothing, EventArgs.Empty), zip))
         sql_cmd("delete from T_PATIENTS where ID = 1")
         access_connection.Close()
-        Assert.True(DB_Backup_Restore.DB_Restore(frm))
-        Assert.Equal(New String() {"Die Sicherung wurde erfolgreich durchgeführt.", _
-                     "Die Wiederherstellung wurde erfolgreich durchgeführt. Die Anwendung wird jetzt beendet."}, Meldungen)
+        Assert.Equal(New String() {"Die Wiederherstellung wurde erfolgreich durchgeführt. Die Anwendung wird jetzt beendet."}, _
+                     Mit_Dialogen(Sub() Assert.True(DB_Backup_Restore.DB_Restore(frm)), zip))
         Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1"))
     End Sub
 
@@ -109,10 +87,8 @@ Public Class VerwaltungTests
             "INSERT INTO T_SQL VALUES (1, 2, 'CREATE TABLE T_NEU (ID LONG)');" & _
             "INSERT INTO T_TXB VALUES (5, 'Knie', 'Kniegelenk', 1, 1, 1, 1, '<root/>', '2026-01-01 00:00:00');" & _
             "INSERT INTO T_FORMULAR SELECT 5, 1, DATUM, 'Kniebefund', 1, 1, 0, 0, F_DATA, 1, 0, 1, 0, MOD_DATE, 'knie-guid' FROM T_FORMULAR WHERE F_ID = 0;")
-        Antworten("")
         DB_Connection.First_Connection()
-        Assert.Equal(1, cls_update.check_update())
-        Assert.Equal(New String() {"Update erfolgreich beendet"}, Meldungen)
+        Assert.Equal(New String() {"Update erfolgreich beendet"}, Mit_Dialogen(Sub() Assert.Equal(1, cls_update.check_update())))
         Assert.Equal("0", one_shot_query("select count(*) from T_NEU"))
         Assert.Equal("Knie", one_shot_query("select name from T_TXB where ID = 5"))
         Assert.Equal("Kniebefund", one_shot_query("select title from T_FORMULAR where F_ID = 1005"))
@@ -124,9 +100,8 @@ Public Class VerwaltungTests
     <Fact> Public Sub Version_10_ist_neuer_als_Version_9()
         sql_cmd("UPDATE T_VERSION SET DB_VERSION = 9")
         Update_Datenbank("UPDATE T_VERSION SET DB_VERSION = 10; INSERT INTO T_SQL VALUES (1, 10, 'CREATE TABLE T_NEU (ID LONG)');")
-        Antworten("")
         DB_Connection.First_Connection()
-        Assert.Equal(1, cls_update.check_update())
+        Mit_Dialogen(Sub() Assert.Equal(1, cls_update.check_update()))
         Assert.Equal("10", one_shot_query("select DB_VERSION from T_VERSION"))
     End Sub
 
@@ -157,9 +132,7 @@ Public Class VerwaltungTests
         frm.txt_kundennr.Text = "4711"
         frm.txt_lizenzcode.Text = "ABCDEFGH"
         frm.list_packete.SetItemChecked(0, True)
-        Antworten("")
-        frm.cmd_ok.PerformClick()
-        Assert.Equal(New String() {"Der eingegebene Lizenzcode ist ungültig!"}, Meldungen)
+        Assert.Equal(New String() {"Der eingegebene Lizenzcode ist ungültig!"}, Mit_Dialogen(AddressOf frm.cmd_ok.PerformClick))
         Assert.True(WSS.QuitLicense)
         Assert.Equal("0", one_shot_query("select count(*) from T_LICENSE"))
         Lizenzierung.check_demo()
