@@ -597,8 +597,9 @@ Partial Public Class B_Editor_2
         pan_left.Dock = DockStyle.Fill
         pan_right.Dock = DockStyle.Right
 
-        MyPanel2.Controls.AddRange(New Control() {pan_left, pan_left_top, Splitter1, pan_right})
-        For Each c As Control In New Control() {pan_left, pan_left_top, Splitter1, pan_right} : c.SendToBack() : Next
+        Dim teile As Control() = {pan_left, pan_left_top, Splitter1, pan_right}
+        MyPanel2.Controls.AddRange(teile)
+        For Each c As Control In teile : c.SendToBack() : Next
 
     End Sub
 

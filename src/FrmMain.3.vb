@@ -229,8 +229,9 @@ Partial Public Class FrmMain
         ' Docking follows the reverse of this order. tb1, added last, takes the outer edge first,
         ' and datagrid, added first, fills whatever space the other docked controls leave.
         ' Reordering this array changes the layout.
-        Me.Controls.AddRange(New Control() {datagrid, lbl_msg, splitter1, TreeView1, splitter2, ButtonBar1, StatusBar1, Panel1, tb1})
-        For Each c As Control In New Control() {datagrid, lbl_msg, splitter1, TreeView1, splitter2, ButtonBar1, StatusBar1, Panel1, tb1} : c.SendToBack() : Next
+        Dim teile As Control() = {datagrid, lbl_msg, splitter1, TreeView1, splitter2, ButtonBar1, StatusBar1, Panel1, tb1}
+        Me.Controls.AddRange(teile)
+        For Each c As Control In teile : c.SendToBack() : Next
     End Sub
 
     Private Sub update_janusgrid(ByVal dbconnection As Object, ByVal sql As Object, ByVal grid As Object)

@@ -123,11 +123,7 @@ Partial Public Class testxml
     Friend WithEvents mnu_status_options_subnodes As System.Windows.Forms.MenuItem
     Friend WithEvents mnu_new_tree As System.Windows.Forms.MenuItem
     Friend WithEvents mnu_export As System.Windows.Forms.MenuItem
-    Friend ReadOnly Property Tool1() As search_tool
-        Get
-            Return tool2
-        End Get
-    End Property
+    Friend WithEvents Tool1 As search_tool
     Friend WithEvents cm_copy As System.Windows.Forms.MenuItem
     Friend WithEvents tool2 As search_tool
     Friend WithEvents menu_help As System.Windows.Forms.MenuItem

@@ -1,28 +1,18 @@
-Imports System.Reflection
-
 Public Class SchnittstelleTests
     <Fact> Public Sub Import_aus_der_Praxis_fuegt_hinzu_und_aktualisiert()
         Dim praxis As String = Path.Combine(Path.GetDirectoryName(Neue_Datenbank()), "PRAXIS.MDB")
-        Dim psi As New ProcessStartInfo("sqlite3", """" & praxis & """")
-        psi.UseShellExecute = False
-        psi.RedirectStandardInput = True
-        Using p As Process = Process.Start(psi)
-            p.StandardInput.Write("CREATE TABLE PATIENTEN (nummer TEXT, name TEXT, vorname TEXT, geburtsdatum TEXT, ort TEXT);" & _
-                "INSERT INTO PATIENTEN VALUES ('P1', 'Meier', 'Eva', '1980-05-04', 'Bonn'), ('P2', 'Schulz', 'Otto', NULL, 'Köln');" & _
-                "CREATE TABLE EMPFAENGER (nummer TEXT, name TEXT, vorname TEXT, titel TEXT);" & _
-                "INSERT INTO EMPFAENGER VALUES ('A1', 'Weber', 'Jana', 'Dr. med.');")
-            p.StandardInput.Close()
-            p.WaitForExit()
-        End Using
+        Sqlite(praxis, "CREATE TABLE PATIENTEN (nummer TEXT, name TEXT, vorname TEXT, geburtsdatum TEXT, ort TEXT);" & _
+            "INSERT INTO PATIENTEN VALUES ('P1', 'Meier', 'Eva', '1980-05-04', 'Bonn'), ('P2', 'Schulz', 'Otto', NULL, 'Köln');" & _
+            "CREATE TABLE EMPFAENGER (nummer TEXT, name TEXT, vorname TEXT, titel TEXT);" & _
+            "INSERT INTO EMPFAENGER VALUES ('A1', 'Weber', 'Jana', 'Dr. med.');")
         sql_cmd("insert into t_connections values ('Praxis', 'Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & praxis & "')")
         Dim frm As New SP_Schnittstelle
-        Dim import As MethodInfo = GetType(SP_Schnittstelle).GetMethod("cmd_import_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
-        frm.GetType().GetMethod("SP_Schnittstelle_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {Nothing, Nothing})
-        import.Invoke(frm, New Object() {Nothing, Nothing})
+        Aufruf(frm, "SP_Schnittstelle_Load", Nothing, Nothing)
+        Aufruf(frm, "cmd_import_Click", Nothing, Nothing)
         Assert.Contains("Patienten: 2 neu, 0 aktualisiert", frm.lbl_ergebnis.Text)
         Assert.Contains("Empfänger: 1 neu, 0 aktualisiert", frm.lbl_ergebnis.Text)
         sql_cmd("update T_PATIENTS set ort = 'Alt' where NUMMER = 'P1'")
-        import.Invoke(frm, New Object() {Nothing, Nothing})
+        Aufruf(frm, "cmd_import_Click", Nothing, Nothing)
         Assert.Contains("Patienten: 0 neu, 2 aktualisiert", frm.lbl_ergebnis.Text)
         Assert.Equal("2", one_shot_query("select count(*) from T_PATIENTS where ID > 1 and aktiv = 1"))
         Assert.Equal("Bonn", one_shot_query("select ort from T_PATIENTS where NUMMER = 'P1'"))

@@ -7,20 +7,24 @@ Public Module TestDatenbank
         Dim ordner As String = Path.Combine(Path.GetTempPath(), "eud_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(ordner)
         Dim datei As String = Path.Combine(ordner, "DATABASE.MDB")
-        Dim psi As New ProcessStartInfo("sqlite3", """" & datei & """")
-        psi.UseShellExecute = False
-        psi.RedirectStandardInput = True
-        Using p As Process = Process.Start(psi)
-            p.StandardInput.Write(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DB", "schema.sql")))
-            p.StandardInput.Close()
-            p.WaitForExit()
-        End Using
+        Sqlite(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DB", "schema.sql")))
         WSS.AppPath = ordner
         WSS.AccessDB = datei
         WSS.UpdateDB = Path.Combine(ordner, "UPDATE.MDB")
         WSS.New_Connection(True)
         Return datei
     End Function
+
+    Public Sub Sqlite(ByVal datei As String, ByVal sql As String)
+        Dim psi As New ProcessStartInfo("sqlite3", """" & datei & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(sql)
+            p.StandardInput.Close()
+            p.WaitForExit()
+        End Using
+    End Sub
 
     Public Function Aufruf(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(obj, args)

@@ -24,17 +24,6 @@ Public Class VerwaltungTests
                End Sub
     End Function
 
-    Private Shared Sub Sqlite(ByVal datei As String, ByVal sql As String)
-        Dim psi As New ProcessStartInfo("sqlite3", """" & datei & """")
-        psi.UseShellExecute = False
-        psi.RedirectStandardInput = True
-        Using p As Process = Process.Start(psi)
-            p.StandardInput.Write(sql)
-            p.StandardInput.Close()
-            p.WaitForExit()
-        End Using
-    End Sub
-
     Private Sub Update_Datenbank(ByVal sql As String)
         Sqlite(WSS.UpdateDB, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DB", "schema.sql")) & _
                "CREATE TABLE T_SQL (ID LONG NOT NULL PRIMARY KEY, DB_VERSION LONG, SQL_COMMAND LONGTEXT);" & sql)
