@@ -162,9 +162,9 @@ Public Class BerichtTests
         Dim haupt As New FrmMain
         Get_Cross_info(cr_id)
         Assert.Equal(1, haupt.do_change_status(3))
-        Assert.Equal("3", one_shot_query("select status from T_CROSS where ID = " & cr_id))
+        Assert.Equal("3", Abfrage("select status from T_CROSS where ID = ?", cr_id))
         Assert.Equal(1, haupt.do_delete_berichte())
-        Assert.Equal("-1", one_shot_query("select status from T_CROSS where ID = " & cr_id))
+        Assert.Equal("-1", Abfrage("select status from T_CROSS where ID = ?", cr_id))
         haupt.Dispose()
     End Sub
 
@@ -193,7 +193,7 @@ Public Class BerichtTests
     <Fact> Public Sub R5_Drucken_nicht_freigegeben_nur_mit_NFB_und_Freigeben_nur_mit_BF()
         Get_Cross_info(Neuer_Bericht())
         For Each fall As Object() In New Object() {New Object() {False, True, "btn_5", 0}, New Object() {True, True, "btn_5", 1}, New Object() {True, False, "btn_6", 0}}
-            sql_cmd("UPDATE T_GLOBALS SET NFB = " & fall(0))
+            Abfrage("UPDATE T_GLOBALS SET NFB = ?", fall(0))
             WSS.BEN.BF = fall(1)
             WSS.WSC.status = 2 : WSS.WSC.retval = 0
             Dim d As New Drucken
@@ -204,7 +204,7 @@ Public Class BerichtTests
             Assert.Equal(fall(3), WSS.WSC.retval)
             d.Dispose()
         Next
-        Assert.Equal("1", one_shot_query("select status from T_CROSS where ID = " & WSS.WSC.CR_ID))
+        Assert.Equal("1", Abfrage("select status from T_CROSS where ID = ?", WSS.WSC.CR_ID))
     End Sub
 
     <Fact> Public Sub R1_Demoversion_sperrt_ab_50_Berichten()

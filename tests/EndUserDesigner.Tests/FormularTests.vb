@@ -16,15 +16,6 @@ Public Class FormularTests
         Return Mit_Dialogen(Sub() Aufruf(d, menue, Nothing, EventArgs.Empty), antwort)
     End Function
 
-    ' Answers an input box with text; closes message boxes.
-    Private Shared Function Eingabe(ByVal text As String) As Action(Of Form)
-        Return Sub(f)
-                   If f.GetType() IsNot GetType(Form) Then f.Close() : Return
-                   f.Controls.OfType(Of TextBox)().Single().Text = text
-                   f.AcceptButton.PerformClick()
-               End Sub
-    End Function
-
     Private Function Designer_fuer(ByVal f_id As Integer, ByVal titel As String) As Designer
         WSS.WSF = New F_info With {.f_id = f_id, .title = titel, .group_id = 1, .author_id = 1}
         Dim d As New Designer
@@ -59,8 +50,8 @@ Public Class FormularTests
     <Fact> Public Sub Neues_Formular_speichern_und_mit_gleichem_Layout_wieder_oeffnen()
         Dim id As Integer = Neues_Formular()
         Assert.Equal("Formular Befund gespeichert", Meldungen.Single())
-        Assert.Equal("Befund|1|1|1", one_shot_query("select title || '|' || version || '|' || group_id || '|' || aktiv from T_FORMULAR where F_ID = " & id))
-        Assert.Equal("TextBox1|2|5|2", one_shot_query("select field_name || '|' || fach_id || '|' || txb_id || '|' || beh from T_FIELDEF where rep_table = 'BERICHT_" & id & "'"))
+        Assert.Equal("Befund|1|1|1", Abfrage("select title || '|' || version || '|' || group_id || '|' || aktiv from T_FORMULAR where F_ID = ?", id))
+        Assert.Equal("TextBox1|2|5|2", Abfrage("select field_name || '|' || fach_id || '|' || txb_id || '|' || beh from T_FIELDEF where rep_table = ?", "BERICHT_" & id))
         Assert.Equal("0", one_shot_query("select count(*) from BERICHT_" & id & " where TextBox1 <> '' or CheckBox1 = 1"))
         Dim d As Designer = Designer_fuer(id, "Befund")
         Assert.Equal("Formular Befund", d.Text)
@@ -106,8 +97,8 @@ Public Class FormularTests
         Detail(d).Add(New AR.TextBox With {.Name = "TextBox3", .Text = "TextBox3"})
         Assert.Equal("Formular Befund gespeichert als Version 2", Speichern(d).Last())
         d.Dispose()
-        Assert.Equal("0", one_shot_query("select aktiv from T_FORMULAR where F_ID = " & id))
-        Assert.Equal("2|1|1", one_shot_query("select version || '|' || aktiv || '|' || (select count(*) from T_FIELDEF where rep_table = 'BERICHT_" & WSS.WSF.f_id & "') from T_FORMULAR where F_ID = " & WSS.WSF.f_id))
+        Assert.Equal("0", Abfrage("select aktiv from T_FORMULAR where F_ID = ?", id))
+        Assert.Equal("2|1|1", Abfrage("select version || '|' || aktiv || '|' || (select count(*) from T_FIELDEF where rep_table = ?) from T_FORMULAR where F_ID = ?", "BERICHT_" & WSS.WSF.f_id, WSS.WSF.f_id))
         Assert.Equal("0", one_shot_query("select count(TextBox3) from BERICHT_" & WSS.WSF.f_id))
     End Sub
 
@@ -123,11 +114,11 @@ Public Class FormularTests
     <Fact> Public Sub Speichern_unter_neuem_Titel()
         Dim id As Integer = Neues_Formular()
         Dim d As Designer = Designer_fuer(id, "Befund")
-        Speichern(d, "mnuSaveAs_Click", Eingabe("Befund Kopie"))
+        Speichern(d, "mnuSaveAs_Click", Antwort("Befund Kopie"))
         d.Dispose()
         Assert.NotEqual(id, WSS.WSF.f_id)
-        Assert.Equal("Befund Kopie|1", one_shot_query("select title || '|' || aktiv from T_FORMULAR where F_ID = " & WSS.WSF.f_id))
-        Assert.Equal("TextBox1|2|5|2", one_shot_query("select field_name || '|' || fach_id || '|' || txb_id || '|' || beh from T_FIELDEF where rep_table = 'BERICHT_" & WSS.WSF.f_id & "'"))
+        Assert.Equal("Befund Kopie|1", Abfrage("select title || '|' || aktiv from T_FORMULAR where F_ID = ?", WSS.WSF.f_id))
+        Assert.Equal("TextBox1|2|5|2", Abfrage("select field_name || '|' || fach_id || '|' || txb_id || '|' || beh from T_FIELDEF where rep_table = ?", "BERICHT_" & WSS.WSF.f_id))
     End Sub
 
     <Fact> Public Sub Loeschen_nur_wenn_kein_Bericht_das_Formular_nutzt()
@@ -135,36 +126,36 @@ Public Class FormularTests
         AddNew_Generic_Record("T_CROSS", New ArrayList From {1, "Bericht", Now, 0, 1, 1, 1, 1, id, "", 1, 1, ""})
         Dim m As New FrmMain
         Assert.Contains("wird noch in Berichten verwendet", Mit_Dialogen(Sub() Assert.Equal(0, m.do_delete_formular("Befund", id))).Last())
-        Assert.Equal("1", one_shot_query("select aktiv from T_FORMULAR where F_ID = " & id))
+        Assert.Equal("1", Abfrage("select aktiv from T_FORMULAR where F_ID = ?", id))
         sql_cmd("update T_CROSS set status = -1 where ID = 1", False)
         Assert.Equal(1, m.do_delete_formular("Befund", id))
-        Assert.Equal("-1", one_shot_query("select aktiv from T_FORMULAR where F_ID = " & id))
+        Assert.Equal("-1", Abfrage("select aktiv from T_FORMULAR where F_ID = ?", id))
     End Sub
 
     <Fact> Public Sub Favorit_entfernen_ueber_die_Liste()
         Dim id As Integer = Neues_Formular()
-        Assert.Equal("1", one_shot_query("select count(*) from T_FORMULAR where favoriten = true and F_ID = " & id))
+        Assert.Equal("1", Abfrage("select count(*) from T_FORMULAR where favoriten = true and F_ID = ?", id))
         Dim m As New FrmMain
         Aufruf(m, "init_benutzer")
         m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Formulare")
         Aufruf(m, "handle_treeview")
         Aufruf(m, "do_buttonbar_action", 8)
-        Assert.Equal("0", one_shot_query("select count(*) from T_FORMULAR where favoriten = true and F_ID = " & id))
+        Assert.Equal("0", Abfrage("select count(*) from T_FORMULAR where favoriten = true and F_ID = ?", id))
     End Sub
 
     <Fact> Public Sub Gruppe_anlegen_umbenennen_und_Formular_verschieben()
         Dim id As Integer = Neues_Formular()
         Dim g As New frm_groups
         g.Show()
-        Mit_Dialogen(AddressOf g.btn_new.PerformClick, Eingabe("Kardio"))
-        Mit_Dialogen(AddressOf g.brn_edit.PerformClick, Eingabe("Kardiologie"))
+        Mit_Dialogen(AddressOf g.btn_new.PerformClick, Antwort("Kardio"))
+        Mit_Dialogen(AddressOf g.brn_edit.PerformClick, Antwort("Kardiologie"))
         Assert.Equal("Kardiologie", one_shot_query("select desc_group from T_DESCGROUP where ID = 2"))
         Dim o As New frm_organisieren
         o.Show()
         o.CB2.SelectedItem = "Kardiologie"
         o.LB1.SelectedIndex = o.LB1.Items.Cast(Of String)().ToList().FindIndex(Function(s) s.EndsWith("##" & id))
         o.btn_move_to.PerformClick()
-        Assert.Equal("2", one_shot_query("select group_id from T_FORMULAR where F_ID = " & id))
+        Assert.Equal("2", Abfrage("select group_id from T_FORMULAR where F_ID = ?", id))
         g.datagrid.MoveLast()
         Assert.Contains("Sie enthält ein oder mehrere Berichte", Mit_Dialogen(AddressOf g.btn_delete.PerformClick).Last())
     End Sub

@@ -5,7 +5,7 @@ Public Class SchnittstelleTests
             "INSERT INTO PATIENTEN VALUES ('P1', 'Meier', 'Eva', '1980-05-04', 'Bonn'), ('P2', 'Schulz', 'Otto', NULL, 'Köln');" & _
             "CREATE TABLE EMPFAENGER (nummer TEXT, name TEXT, vorname TEXT, titel TEXT);" & _
             "INSERT INTO EMPFAENGER VALUES ('A1', 'Weber', 'Jana', 'Dr. med.');")
-        sql_cmd("insert into t_connections values ('Praxis', 'Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & praxis & "')")
+        Abfrage("insert into t_connections values ('Praxis', ?)", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & praxis)
         Dim frm As New SP_Schnittstelle
         Aufruf(frm, "SP_Schnittstelle_Load", Nothing, Nothing)
         Aufruf(frm, "cmd_import_Click", Nothing, Nothing)

@@ -32,13 +32,13 @@ Public Class StammdatenTests
         f.cmb_typ.SelectedIndex = 2
         f.cmd_ok_Click(Nothing, Nothing)
         Dim id As Integer = CInt(one_shot_query("select ID from T_DOCTORS where name = 'Schmidt' and aktiv = 1"))
-        Assert.Equal("Sonstige", one_shot_query("select T_DESCTYP.DESCRIPTION from T_DOCTORS LEFT JOIN T_DESCTYP ON T_DOCTORS.TYP_ID = T_DESCTYP.ID where T_DOCTORS.ID = " & id))
+        Assert.Equal("Sonstige", Abfrage("select T_DESCTYP.DESCRIPTION from T_DOCTORS LEFT JOIN T_DESCTYP ON T_DOCTORS.TYP_ID = T_DESCTYP.ID where T_DOCTORS.ID = ?", id))
         Dim g As New frm_doctors With {.id = id, .neu = False}
         g.stammdaten_Load(Nothing, Nothing)
         Assert.Equal(2, g.cmb_typ.SelectedIndex)
         g.txt_ort.Text = "Berlin"
         g.cmd_ok_Click(Nothing, Nothing)
-        Assert.Equal("Berlin|030 1", one_shot_query("select ort || '|' || tel from T_DOCTORS where ID = " & id))
+        Assert.Equal("Berlin|030 1", Abfrage("select ort || '|' || tel from T_DOCTORS where ID = ?", id))
     End Sub
 
     <Fact> Public Sub Empfaenger_ohne_Name_oder_Telefon_wird_nicht_gespeichert()
@@ -61,7 +61,7 @@ Public Class StammdatenTests
                 p.calendar.Value = geburt
                 Assert.Empty(Mit_Dialogen(Sub() p.cmd_ok_Click(Nothing, Nothing)))
                 ids.Add(one_shot_query("select ID from T_PATIENTS where name = 'Berg' and aktiv = 1"))
-                sql_cmd("update T_PATIENTS set aktiv = 0 where id = " & ids(i - 1))
+                Abfrage("update T_PATIENTS set aktiv = 0 where id = ?", ids(i - 1))
             Next
             Assert.Equal(ids(0), ids(1))
             Assert.Equal("1", one_shot_query("select count(*) from T_PATIENTS where name = 'Berg' and " & If(geburt = Nothing, "datum IS NULL", "datum = cdate('12.03.1985')")))
@@ -77,13 +77,13 @@ Public Class StammdatenTests
         g.stammdaten_Load(Nothing, Nothing)
         g.txt_desc.Text = "Herz und Kreislauf"
         g.cmd_ok_Click(Nothing, Nothing)
-        Assert.Equal("Herz und Kreislauf", one_shot_query("select description from T_FACHBEREIT where ID = " & id))
+        Assert.Equal("Herz und Kreislauf", Abfrage("select description from T_FACHBEREIT where ID = ?", id))
     End Sub
 
     <Fact> Public Sub Autor_anlegen_mit_Voreinstellung_und_Standard_Schnellzugriff()
         Dim id As Integer = Neuer_Autor()
-        Assert.Equal("geheim|1|1|1|0|0|0|2|0", one_shot_query("select kennwort || '|' || art || '|' || bs || '|' || bf || '|' || fb || '|' || tb || '|' || bv || '|' || ba || '|' || stan_ben from T_BENUTZER where ID = " & id))
-        Assert.Equal("7", one_shot_query("select count(*) from T_SETTINGS where userid = " & id))
+        Assert.Equal("geheim|1|1|1|0|0|0|2|0", Abfrage("select kennwort || '|' || art || '|' || bs || '|' || bf || '|' || fb || '|' || tb || '|' || bv || '|' || ba || '|' || stan_ben from T_BENUTZER where ID = ?", id))
+        Assert.Equal("7", Abfrage("select count(*) from T_SETTINGS where userid = ?", id))
     End Sub
 
     <Fact> Public Sub Anmelden_nur_mit_richtigem_Kennwort_und_Menues_nach_Rechten()
@@ -123,7 +123,7 @@ Public Class StammdatenTests
         Assert.Equal(7, Angemeldet(1).ButtonBar1.Groups("main").Items.Count)
         m = Angemeldet(id)
         m.TreeView1.SelectedNode = m.TreeView1.Nodes(0)
-        m.ButtonBar1.GetType().GetField("m_MouseButton", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m.ButtonBar1, m.ButtonBar1.Groups("main").Items(7))
+        Feld(m.ButtonBar1.GetType(), "m_MouseButton").SetValue(m.ButtonBar1, m.ButtonBar1.Groups("main").Items(7))
         m.ButtonBar1.menOpen.PerformClick()
         Assert.Equal("Mitarbeiter\Dr. Mueller", m.TreeView1.SelectedNode.FullPath)
     End Sub
@@ -135,7 +135,7 @@ Public Class StammdatenTests
         Dim f As New Form
         f.Controls.Add(bar)
         f.Show()
-        Dim maus As FieldInfo = bar.GetType().GetField("m_MouseButton", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim maus As FieldInfo = Feld(bar.GetType(), "m_MouseButton")
         maus.SetValue(bar, bar.Groups("main").Items(0))
         bar.menRemove.PerformClick()
         maus.SetValue(bar, bar.Groups("main").Items(0))

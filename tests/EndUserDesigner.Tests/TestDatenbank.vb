@@ -26,6 +26,43 @@ Public Module TestDatenbank
         End Using
     End Sub
 
+    ' Runs sql on the program's connection with werte as its ? parameters; returns the first value as text.
+    Public Function Abfrage(ByVal sql As String, ByVal ParamArray werte() As Object) As String
+        Dim cmd = access_connection.CreateCommand()
+        cmd.CommandText = sql
+        For Each wert As Object In werte
+            cmd.Parameters.Add("?", wert)
+        Next
+        Dim ergebnis As Object = cmd.ExecuteScalar()
+        If ergebnis Is Nothing Then Return Nothing
+        Return ergebnis.ToString()
+    End Function
+
+    Public Function Feld(ByVal typ As Type, ByVal name As String) As Reflection.FieldInfo
+        Return typ.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+    End Function
+
+    ' Gives a file dialog text as file name, fills an input box with text and accepts it, presses the button
+    ' captioned text in a program dialog, closes message boxes.
+    Public Function Antwort(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   If f.GetType().Name = "MessageBoxForm" Then
+                       f.Close()
+                   ElseIf f.GetType().Name = "DialogForm" Then
+                       Dim dlg As Object = Feld(f.GetType(), "owner").GetValue(f)
+                       CType(Feld(GetType(FileDialog), "fileNameComboBox").GetValue(dlg), ComboBox).Text = text
+                       CType(Feld(GetType(FileDialog), "openSaveButton").GetValue(dlg), Button).PerformClick()
+                   ElseIf f.GetType() Is GetType(Form) Then
+                       f.Controls.OfType(Of TextBox)().Single().Text = text
+                       f.AcceptButton.PerformClick()
+                   Else
+                       For Each c As Control In f.Controls
+                           If TypeOf c Is Button AndAlso text <> "" AndAlso c.Text = text Then CType(c, Button).PerformClick()
+                       Next
+                   End If
+               End Sub
+    End Function
+
     Public Function Aufruf(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(obj, args)
     End Function

@@ -75,7 +75,7 @@ Public Class TextbausteinTests
         c.btn_ok.PerformClick()
         Assert.True(WSS.TXB.created)
         Aufruf(f, "do_save")
-        Assert.Equal(",1,|,1,", one_shot_query("select ZUO_FORM || '|' || ZUO_FACH from T_ZUORDNUNG where ID = " & WSS.TXB.ID))
+        Assert.Equal(",1,|,1,", Abfrage("select ZUO_FORM || '|' || ZUO_FACH from T_ZUORDNUNG where ID = ?", WSS.TXB.ID))
         Dim d As New txb_choice
         d.Show()
         Assert.Equal("Thorax", d.txt_name.Text)
@@ -90,7 +90,7 @@ Public Class TextbausteinTests
         Aufruf(m, "handle_treeview")
         Assert.Equal(1, m.datagrid.RecordCount)
         Mit_Dialogen(AddressOf m.textbaustein_delete, Sub(d) d.DialogResult = DialogResult.Yes)
-        Assert.Equal("-1", one_shot_query("select status_id from T_TXB where ID = " & WSS.TXB.ID))
+        Assert.Equal("-1", Abfrage("select status_id from T_TXB where ID = ?", WSS.TXB.ID))
         Assert.Equal(0, m.datagrid.RecordCount)
     End Sub
 

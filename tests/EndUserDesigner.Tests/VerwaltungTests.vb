@@ -1,28 +1,5 @@
-Imports System.Reflection
-
 Public Class VerwaltungTests
     Private ordner As String = Path.GetDirectoryName(Neue_Datenbank())
-
-    Private Shared Function Feld(ByVal obj As Object, ByVal typ As Type, ByVal name As String) As Object
-        Return typ.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
-    End Function
-
-    ' Gives a file dialog text as file name, presses the button captioned text in a program dialog, closes message boxes.
-    Private Shared Function Antwort(ByVal text As String) As Action(Of Form)
-        Return Sub(f)
-                   If f.GetType().Name = "MessageBoxForm" Then
-                       f.Close()
-                   ElseIf f.GetType().Name = "DialogForm" Then
-                       Dim dlg As Object = Feld(f, f.GetType(), "owner")
-                       CType(Feld(dlg, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = text
-                       CType(Feld(dlg, GetType(FileDialog), "openSaveButton"), Button).PerformClick()
-                   Else
-                       For Each c As Control In f.Controls
-                           If TypeOf c Is Button AndAlso text <> "" AndAlso c.Text = text Then CType(c, Button).PerformClick()
-                       Next
-                   End If
-               End Sub
-    End Function
 
     Private Sub Update_Datenbank(ByVal sql As String)
         Sqlite(WSS.UpdateDB, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DB", "schema.sql")) & _
@@ -72,8 +49,9 @@ Public Class VerwaltungTests
     End Sub
 
     <Fact> Public Sub Neuere_UPDATE_MDB_wird_beim_Start_eingespielt()
-        Update_Datenbank("UPDATE T_VERSION SET DB_VERSION = 2, CONTENT_VERSION = 2;" & _
-            "INSERT INTO T_SQL VALUES (1, 2, 'CREATE TABLE T_NEU (ID LONG)');" & _
+        sql_cmd("UPDATE T_VERSION SET DB_VERSION = 9")
+        Update_Datenbank("UPDATE T_VERSION SET DB_VERSION = 10, CONTENT_VERSION = 2;" & _
+            "INSERT INTO T_SQL VALUES (1, 10, 'CREATE TABLE T_NEU (ID LONG)');" & _
             "INSERT INTO T_TXB VALUES (5, 'Knie', 'Kniegelenk', 1, 1, 1, 1, '<root/>', '2026-01-01 00:00:00');" & _
             "INSERT INTO T_FORMULAR SELECT 5, 1, DATUM, 'Kniebefund', 1, 1, 0, 0, F_DATA, 1, 0, 1, 0, MOD_DATE, 'knie-guid' FROM T_FORMULAR WHERE F_ID = 0;")
         DB_Connection.First_Connection()
@@ -82,16 +60,8 @@ Public Class VerwaltungTests
         Assert.Equal("Knie", one_shot_query("select name from T_TXB where ID = 5"))
         Assert.Equal("Kniebefund", one_shot_query("select title from T_FORMULAR where F_ID = 1005"))
         Assert.Equal("0", one_shot_query("select count(*) from BERICHT_1005"))
-        Assert.Equal("2|2", one_shot_query("select DB_VERSION || '|' || CONTENT_VERSION from T_VERSION"))
+        Assert.Equal("10|2", one_shot_query("select DB_VERSION || '|' || CONTENT_VERSION from T_VERSION"))
         Assert.False(WSS.Is_Database_Updating())
-    End Sub
-
-    <Fact> Public Sub Version_10_ist_neuer_als_Version_9()
-        sql_cmd("UPDATE T_VERSION SET DB_VERSION = 9")
-        Update_Datenbank("UPDATE T_VERSION SET DB_VERSION = 10; INSERT INTO T_SQL VALUES (1, 10, 'CREATE TABLE T_NEU (ID LONG)');")
-        DB_Connection.First_Connection()
-        Mit_Dialogen(Sub() Assert.Equal(1, cls_update.check_update()))
-        Assert.Equal("10", one_shot_query("select DB_VERSION from T_VERSION"))
     End Sub
 
     <Fact> Public Sub Start_wartet_solange_ein_anderer_aktualisiert()
