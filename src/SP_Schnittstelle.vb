@@ -107,11 +107,12 @@ Public Class SP_Schnittstelle
             WSS.STA = New stammdaten_Info
             For i = 0 To dr.FieldCount - 1
                 Dim feld As Reflection.FieldInfo = GetType(stammdaten_Info).GetField(LCase(dr.GetName(i)))
-                If feld Is Nothing Then
-                ElseIf feld.FieldType Is GetType(Integer) Then
-                    feld.SetValue(WSS.STA, DataConvert.ReadInteger(dr.GetValue(i)))
-                Else
-                    feld.SetValue(WSS.STA, DataConvert.ReadString(dr.GetValue(i)))
+                If feld IsNot Nothing Then
+                    If feld.FieldType Is GetType(Integer) Then
+                        feld.SetValue(WSS.STA, DataConvert.ReadInteger(dr.GetValue(i)))
+                    Else
+                        feld.SetValue(WSS.STA, DataConvert.ReadString(dr.GetValue(i)))
+                    End If
                 End If
             Next
             Dim arr As New ArrayList

@@ -187,7 +187,6 @@ Namespace Global.DataDynamics.ActiveReports
         Public Property CanGrow As Boolean = True
         Public Property CanShrink As Boolean
         Public Property Multiline As Boolean = True
-        Public Property WordWrap As Boolean = True
         Public Property SummaryRunning As SummaryRunning = SummaryRunning.None
         Public Property SummaryType As SummaryType = SummaryType.None
     End Class
@@ -200,7 +199,6 @@ Namespace Global.DataDynamics.ActiveReports
         Public Property ClassName As String = "Normal"
         Public Property Style As String = ""
         Public Property Alignment As TextAlignment = TextAlignment.Left
-        Public Property WordWrap As Boolean = True
     End Class
 
     Public Class CheckBox
@@ -386,7 +384,6 @@ Namespace Global.DataDynamics.ActiveReports
         Public Property Visible As Boolean = True
         Public Property CanGrow As Boolean = True
         Public Property CanShrink As Boolean
-        Public Property KeepTogether As Boolean
         Public Property BackColor As Color = Color.Transparent
 
         Public ReadOnly Property Controls As ControlCollection
@@ -513,7 +510,6 @@ Namespace Global.DataDynamics.ActiveReports.DataSources
     Public Class OleDBDataSource
         Public Property ConnectionString As String = ""
         Public Property SQL As String = ""
-        Public Property CommandTimeout As Integer = 30
     End Class
 
 End Namespace

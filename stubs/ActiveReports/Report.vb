@@ -361,7 +361,7 @@ Namespace Global.DataDynamics.ActiveReports
             Dim i0 As Integer = text.IndexOf("<"c)
             Dim i1 As Integer = text.LastIndexOf(">"c)
             If i0 < 0 OrElse i1 < i0 Then
-                If text.Trim(ChrW(0), ChrW(&HFEFF), ChrW(&HFFFD), " "c, vbCr, vbLf, vbTab) <> "" Then Throw New ReportException("Invalid report layout")
+                If text.Trim(ChrW(0), ChrW(&HFEFF), ChrW(&HFFFD), " "c, vbCr, vbLf, vbTab) <> "" Then Throw New ReportException("Ungültiges Berichtslayout")
                 ApplyLayout(Nothing)
                 Return
             End If
@@ -369,9 +369,9 @@ Namespace Global.DataDynamics.ActiveReports
             Try
                 x.LoadXml(text.Substring(i0, i1 - i0 + 1))
             Catch ex As XmlException
-                Throw New ReportException("Invalid report layout: " & ex.Message, ex)
+                Throw New ReportException("Ungültiges Berichtslayout: " & ex.Message, ex)
             End Try
-            If x.DocumentElement.Name <> "ActiveReportsLayout" Then Throw New ReportException("Invalid report layout")
+            If x.DocumentElement.Name <> "ActiveReportsLayout" Then Throw New ReportException("Ungültiges Berichtslayout")
             ApplyLayout(x.DocumentElement)
         End Sub
 

@@ -142,11 +142,8 @@ Namespace Global.System.Data.OleDb
             End Using
             Return t
         End Function
-        Public Shadows Function CreateCommand() As OleDbCommand
-            Return New OleDbCommand("", Me)
-        End Function
         Protected Overrides Function CreateDbCommand() As DbCommand
-            Return CreateCommand()
+            Return New OleDbCommand("", Me)
         End Function
     End Class
 
@@ -201,9 +198,6 @@ Namespace Global.System.Data.OleDb
                 Return _pars
             End Get
         End Property
-        Public Shadows Function CreateParameter() As OleDbParameter
-            Return New OleDbParameter()
-        End Function
         Protected Overrides Function CreateDbParameter() As DbParameter
             Return New OleDbParameter()
         End Function
@@ -574,9 +568,6 @@ Namespace Global.System.Data.OleDb
         Public Event RowUpdating As EventHandler(Of RowUpdatingEventArgs)
         Public Sub New()
         End Sub
-        Public Sub New(ByVal selectCommand As OleDbCommand)
-            Me.SelectCommand = selectCommand
-        End Sub
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
             SelectCommand = New OleDbCommand(selectCommandText, selectConnection)
         End Sub
@@ -591,28 +582,12 @@ Namespace Global.System.Data.OleDb
                 MyBase.SelectCommand = value
             End Set
         End Property
-        Public Shadows Property InsertCommand As OleDbCommand
-            Get
-                Return CType(MyBase.InsertCommand, OleDbCommand)
-            End Get
-            Set(ByVal value As OleDbCommand)
-                MyBase.InsertCommand = value
-            End Set
-        End Property
         Public Shadows Property UpdateCommand As OleDbCommand
             Get
                 Return CType(MyBase.UpdateCommand, OleDbCommand)
             End Get
             Set(ByVal value As OleDbCommand)
                 MyBase.UpdateCommand = value
-            End Set
-        End Property
-        Public Shadows Property DeleteCommand As OleDbCommand
-            Get
-                Return CType(MyBase.DeleteCommand, OleDbCommand)
-            End Get
-            Set(ByVal value As OleDbCommand)
-                MyBase.DeleteCommand = value
             End Set
         End Property
         Protected Overrides Sub OnRowUpdating(ByVal value As RowUpdatingEventArgs)
@@ -631,14 +606,8 @@ Namespace Global.System.Data.OleDb
             Me.New()
             DataAdapter = adapter
         End Sub
-        Public Shadows Function GetInsertCommand() As OleDbCommand
-            Return CType(MyBase.GetInsertCommand(), OleDbCommand)
-        End Function
         Public Shadows Function GetUpdateCommand() As OleDbCommand
             Return CType(MyBase.GetUpdateCommand(), OleDbCommand)
-        End Function
-        Public Shadows Function GetDeleteCommand() As OleDbCommand
-            Return CType(MyBase.GetDeleteCommand(), OleDbCommand)
         End Function
         Protected Overrides Sub ApplyParameterInfo(ByVal parameter As DbParameter, ByVal datarow As DataRow, ByVal statementType As StatementType, ByVal whereClause As Boolean)
         End Sub

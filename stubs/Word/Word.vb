@@ -111,15 +111,6 @@ Namespace Global.Microsoft.Office.Interop.Word
             mApp = app
         End Sub
 
-        Public Property Content() As Object
-            Get
-                Return Range()
-            End Get
-            Set(ByVal value As Object)
-                Range().Text = CStr(If(TypeOf value Is Range, DirectCast(value, Range).Text, value))
-            End Set
-        End Property
-
         Public Function Range(Optional ByVal Start As Object = Nothing, Optional ByVal [End] As Object = Nothing) As Range
             Dim s As Integer = If(Start Is Nothing, 0, CInt(Start))
             Return New Range(Me, s, If([End] Is Nothing, Text.Length, CInt([End])))

@@ -28,10 +28,12 @@ Public Module TestDatenbank
 
     ' Runs sql on the program's connection with werte as its ? parameters; returns the first value as text.
     Public Function Abfrage(ByVal sql As String, ByVal ParamArray werte() As Object) As String
-        Dim cmd = access_connection.CreateCommand()
+        Dim cmd As Common.DbCommand = CType(access_connection, Common.DbConnection).CreateCommand()
         cmd.CommandText = sql
         For Each wert As Object In werte
-            cmd.Parameters.Add("?", wert)
+            Dim parameter As Common.DbParameter = cmd.CreateParameter()
+            parameter.Value = wert
+            cmd.Parameters.Add(parameter)
         Next
         Dim ergebnis As Object = cmd.ExecuteScalar()
         If ergebnis Is Nothing Then Return Nothing
