@@ -145,6 +145,7 @@ Partial Public Class B_Editor_2
                     Me.Text = WSC.title & " (Als vorlage)"
                 End If
             End If
+            Me.form_title = Me.Text
             ' Reset after loading, because setting txt_title.Text raises TextChanged and sets the
             ' flag.
             data_changed = False

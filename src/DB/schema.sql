@@ -48,7 +48,7 @@ INSERT INTO T_PATIENTS VALUES (1, 'Herr', 'Sehr geehrter Herr', 'Mustermann', 'M
   'Musterstadt', '12345', 'Deutschland', '0123 456789', '', '', '', '', '', 1, NULL, NULL);
 INSERT INTO T_DOCTORS VALUES (1, 'Herr', 'Sehr geehrter Herr Kollege', 'Muster', 'Hans', '', 'Praxisweg 2', 'Musterstadt', '12345',
   'Deutschland', '0123 987654', 'Praxis Dr. Muster', '', '', '', '', 'Dr. med.', 'Allgemeinmedizin', 1, NULL, NULL, 0);
-INSERT INTO T_FORMULAR VALUES (0, 1, '2000-01-01 00:00:00', 'Neues Formular', 1, 1, 0, 0,
+INSERT INTO T_FORMULAR VALUES (0, 1, '2000-01-01 00:00:00', 'Neues Formular', 1, 0, 0, 0,
   '<ActiveReportsLayout Version="2"><Section Type="PageHeader"/><Section Type="Detail"/><Section Type="PageFooter"/></ActiveReportsLayout>',
   0, 0, 0, 0, '2000-01-01 00:00:00',
   '00000000-0000-0000-0000-000000000000');

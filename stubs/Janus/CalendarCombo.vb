@@ -130,7 +130,6 @@ Namespace Global.Janus.Windows.CalendarCombo
                 If value = m_null Then Return
                 m_null = value
                 ShowText()
-                OnValueChanged(EventArgs.Empty)
             End Set
         End Property
 

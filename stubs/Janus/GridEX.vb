@@ -570,6 +570,39 @@ Namespace Global.Janus.Windows.GridEX
         End Sub
     End Class
 
+    ' The DataGridView under GridEX: Ctrl+click adds or removes a row, a right-click on a selected row keeps the
+    ' selection, and MouseReleased comes after a column resize has taken its width.
+    Friend Class GridView
+        Inherits DataGridView
+
+        Public Event MouseReleased As MouseEventHandler
+
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+            If Not MultiSelect OrElse hit.Type <> DataGridViewHitTestType.Cell Then
+                MyBase.OnMouseDown(e)
+                Return
+            End If
+            If e.Button = MouseButtons.Right AndAlso Rows(hit.RowIndex).Selected Then Return
+            Dim toggle As Boolean = e.Button = MouseButtons.Left AndAlso (ModifierKeys And Keys.Control) = Keys.Control
+            Dim keep As New List(Of DataGridViewRow)
+            For Each r As DataGridViewRow In SelectedRows
+                keep.Add(r)
+            Next
+            MyBase.OnMouseDown(e)
+            If Not toggle Then Return
+            For Each r As DataGridViewRow In Rows
+                Dim sel As Boolean = keep.Contains(r) Xor r.Index = hit.RowIndex
+                If r.Selected <> sel Then r.Selected = sel
+            Next
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            RaiseEvent MouseReleased(Me, e)
+        End Sub
+    End Class
+
     Public Class GridEX
         Inherits UserControl
         Implements ISupportInitialize
@@ -579,7 +612,7 @@ Namespace Global.Janus.Windows.GridEX
         Public Event CellValueChanged(ByVal sender As Object, ByVal e As ColumnActionEventArgs)
         Public Event ColumnButtonClick(ByVal sender As Object, ByVal e As ColumnActionEventArgs)
 
-        Private WithEvents m_dgv As New DataGridView
+        Private WithEvents m_dgv As New GridView
         Private m_table As GridEXTable
         Private m_source As Object
         Private m_view As DataView
@@ -1064,7 +1097,7 @@ Namespace Global.Janus.Windows.GridEX
             OnClick(e)
         End Sub
 
-        Private Sub m_dgv_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles m_dgv.MouseUp
+        Private Sub m_dgv_MouseReleased(ByVal sender As Object, ByVal e As MouseEventArgs) Handles m_dgv.MouseReleased
             OnMouseUp(e)
         End Sub
 

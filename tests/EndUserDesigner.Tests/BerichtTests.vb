@@ -105,6 +105,7 @@ Public Class BerichtTests
         Dim cr_id As Integer = Neuer_Bericht()
         Get_Cross_info(cr_id) : Get_Formular_info(WSS.WSC.f_id)
         Dim ed As B_Editor_2 = Editor(False, False)
+        Assert.Equal("Bericht bearbeiten - Schmidt, Anna - Schritt 1 von 2", ed.Text)
         Assert.Equal("Lunge frei belüftet.", ed.current_usercontrol.richtext.Text)
         ed.current_usercontrol.richtext.Text = "Erguss links."
         ed.do_save(False)
@@ -138,6 +139,17 @@ Public Class BerichtTests
         ed.Dispose()
     End Sub
 
+    <Fact> Public Sub E4_unberuehrtes_Datum_bleibt_leer()
+        Dim rpt As New ActiveReport
+        rpt.Sections(1).Controls.Add(New DataDynamics.ActiveReports.TextBox With {.Name = "Datum1", .Tag = "#GETD#Aufnahmedatum", .Text = "15.12.2026"})
+        f_id = AddNew_Formular(rpt, 1, "Aufnahme", 1, 1)
+        create_bericht_table(f_id, rpt)
+        Dim ed As B_Editor_2 = Editor(True, False)
+        Assert.True(ed.do_save(True))
+        ed.Dispose()
+        Assert.Equal("", Abfrage("select Datum1 from BERICHT_" & f_id & " where BID = ?", WSS.WSC.BID))
+    End Sub
+
     <Fact> Public Sub E8_leeres_Pflichtfeld_verhindert_das_Speichern()
         Dim ed As B_Editor_2 = Editor(True, False, "", "Ruhe")
         Assert.Equal(2, ed.check_empty_fields())
@@ -166,6 +178,24 @@ Public Class BerichtTests
         Assert.Equal(1, haupt.do_delete_berichte())
         Assert.Equal("-1", Abfrage("select status from T_CROSS where ID = ?", cr_id))
         haupt.Dispose()
+    End Sub
+
+    <Fact> Public Sub R7_Rechtsklick_behaelt_die_Auswahl_und_loescht_beide()
+        Dim ids() As Integer = {Neuer_Bericht(), Neuer_Bericht()}
+        Dim haupt As New FrmMain
+        Aufruf(haupt, "init_benutzer")
+        haupt.TreeView1.SelectedNode = haupt.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Berichte")
+        Aufruf(haupt, "handle_treeview")
+        Dim f As New Form
+        f.Controls.Add(haupt.datagrid)
+        f.Show()
+        Dim dgv As DataGridView = haupt.datagrid.Controls.OfType(Of DataGridView)().Single()
+        dgv.Rows(0).Selected = True : dgv.Rows(1).Selected = True
+        Dim zeile = dgv.GetRowDisplayRectangle(1, False)
+        Aufruf(dgv, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, zeile.Top + 3, 0))
+        Assert.Contains("Wollen Sie diese Berichte löschen?", Mit_Dialogen(AddressOf haupt.cm_delete.PerformClick))
+        Assert.Equal("2", Abfrage("select count(*) from T_CROSS where status = -1 and ID in (?, ?)", ids(0), ids(1)))
+        f.Dispose()
     End Sub
 
     <Fact> Public Sub E8_Freigeben_nur_mit_Recht_BF()

@@ -159,4 +159,13 @@ Public Class FormularTests
         g.datagrid.MoveLast()
         Assert.Contains("Sie enthält ein oder mehrere Berichte", Mit_Dialogen(AddressOf g.btn_delete.PerformClick).Last())
     End Sub
+
+    <Fact> Public Sub Gruppe_Allgemein_mit_Formular_wird_nicht_geloescht()
+        Neues_Formular()
+        AddNew_Generic_Record("T_DESCGROUP", New ArrayList From {2, "Kardiologie"})
+        Dim g As New frm_groups
+        g.Show()
+        Assert.Contains("Sie enthält ein oder mehrere Berichte", Mit_Dialogen(AddressOf g.btn_delete.PerformClick).Last())
+        Assert.Equal("1", one_shot_query("select count(*) from T_DESCGROUP where ID = 1"))
+    End Sub
 End Class

@@ -104,6 +104,25 @@ Public Class StammdatenTests
         Assert.True(m.mnu_benutzer_verwaltung.Enabled And m.mnu_berichte_einstellungen.Enabled)
     End Sub
 
+    <Fact> Public Sub Gezogene_Spaltenbreite_bleibt_beim_naechsten_Besuch()
+        Directory.CreateDirectory(Path.Combine(WSS.AppPath, "config"))
+        Abfrage("insert into T_PATIENTS (ID, NAME, AKTIV) values (?, ?, ?)", 2, "Berg", 1)
+        Dim m As FrmMain = Angemeldet(1)
+        Dim zeige = Sub(t As String)
+                        m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = t)
+                        Aufruf(m, "handle_treeview")
+                    End Sub
+        zeige("Patienten")
+        Dim dgv As DataGridView = m.datagrid.Controls.OfType(Of DataGridView)().Single()
+        Dim spalte = dgv.GetColumnDisplayRectangle(dgv.Columns("Anrede").Index, False)
+        Aufruf(dgv, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, spalte.Right - 3, 5, 0))
+        Aufruf(dgv, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, spalte.Right + 77, 5, 0))
+        Aufruf(dgv, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, spalte.Right + 77, 5, 0))
+        zeige("Empfänger")
+        zeige("Patienten")
+        Assert.Equal(spalte.Width + 80, m.datagrid.RootTable.Columns("Anrede").Width)
+    End Sub
+
     <Fact> Public Sub Symbolleiste_Loeschen_erreicht_ihre_Aktion()
         Dim m As FrmMain = Angemeldet(1)
         m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Mitarbeiter")
