@@ -10,7 +10,7 @@ Partial Public Class testxml
         If e.Node Is Nothing Then Exit Sub
         'Strg/Umschalt erweitern die Auswahl nur beim Klicken, nicht bei Strg+N, Suche usw.
         Dim s As Integer = status
-        If e.Action <> TreeViewAction.ByMouse Then status = 1
+        If e.Action = TreeViewAction.ByMouse Then status = klick_status() Else status = 1
         handle_selection(e.Node)
         status = s
         node_text.Text = e.Node.Text
@@ -24,11 +24,21 @@ Partial Public Class testxml
         Dim n As TreeNode = TreeView1.GetNodeAt(e.X, e.Y)
         If n Is Nothing OrElse sel_ar.Contains(n) Then Exit Sub
         If n Is TreeView1.SelectedNode Then
+            Dim s As Integer = status
+            status = klick_status()
             handle_selection(n)
+            status = s
         ElseIf e.Button = MouseButtons.Right Then
             TreeView1.SelectedNode = n
         End If
     End Sub
+
+    'Strg/Umschalt so, wie sie beim Klicken gedrückt sind, auch wenn sie gedrückt wurden, bevor der Baum den Fokus hatte
+    Private Function klick_status() As Integer
+        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then Return 3
+        If (Control.ModifierKeys And Keys.Control) = Keys.Control Then Return 2
+        Return 1
+    End Function
 
     'Text und Code aus den Textfeldern übernehmen, wenn der Baum den Fokus zurückbekommt
     Private Sub TreeView1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeView1.GotFocus
@@ -167,6 +177,7 @@ Partial Public Class testxml
 
     Private Sub mnu_undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_undo.Click
         If undo_empty Or undo_count = 0 Then Exit Sub
+        save_state(undo_count)
         undo_count -= 1
         load_state(undo_count)
     End Sub

@@ -359,6 +359,7 @@ Partial Public Class testxml
                 testo = tool2.CB_text
                 search_and_replace(action)
         End Select
+        If action <> "FIND" And Not TreeView1.SelectedNode Is Nothing Then node_text.Text = TreeView1.SelectedNode.Text
         TreeView1.Focus()
         create_redo()
     End Sub 'Tool1_click
@@ -566,7 +567,6 @@ Partial Public Class testxml
         Next
         TreeView1.EndUpdate()
         sel_ar.Clear()
-        Application.DoEvents()
     End Sub
 
     'ricerca sub-classe delle procedure ricorsive

@@ -222,6 +222,7 @@ Partial Public Class testxml
 				Dim dn As TreeNode
 				dn = ntn
 				sync_hash(ht, dn)
+				modified = True
 			End If
 			fTreeView.Nodes.Clear()
 		Catch eX As Exception

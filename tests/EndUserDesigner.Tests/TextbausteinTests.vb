@@ -109,5 +109,37 @@ Public Class TextbausteinTests
         Assert.Equal("Herz unauffällig", zweig.Nodes(0).Text)
         Assert.True(f.ht.Contains(zweig.Nodes(0)))
         Assert.Equal(id, WSS.TXB.ID)
+        Assert.Contains("Wollen Sie die vorgenommenen Anderungen speichern ?", Mit_Dialogen(AddressOf f.Close))
+    End Sub
+
+    <Fact> Public Sub Ersetzen_bleibt_nach_dem_Speichern()
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(1)
+        f.tool2.CB_text = "frei"
+        f.tool2.CBreplace.Text = "ohne Befund"
+        Aufruf(f, "tool1_click", "REPLACE")
+        Aufruf(f, "do_save")
+        Assert.Equal("Lunge ohne Befund", f.TreeView1.Nodes(0).Nodes(1).Text)
+    End Sub
+
+    <Fact> Public Sub Rechtschreibpruefung_aus_dem_Kontextmenue_laesst_Textfeld_und_Auswahl_beisammen()
+        Dim r = f.TreeView1.Nodes(0).Nodes(0).Bounds
+        f.BeginInvoke(New Action(Sub() Aufruf(f, "cmn_spell_check_whole_tree_Click", Nothing, EventArgs.Empty)))
+        Mit_Dialogen(Sub()
+                         Aufruf(f, "TreeView1_MouseDown", f.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, r.X + 2, r.Y + 2, 0))
+                         Application.DoEvents()
+                     End Sub)
+        Assert.Equal("Lunge frei", f.TreeView1.SelectedNode.Text)
+        Assert.Equal("Lunge frei", f.node_text.Text)
+    End Sub
+
+    <Fact> Public Sub Wiederholen_nach_Rueckgaengig_behaelt_die_Umbenennung()
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(0)
+        Aufruf(f, "set_selected_node_status", "bold")
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(1)
+        f.node_text.Text = "Lunge o. B."
+        Aufruf(f, "node_text_update")
+        Aufruf(f, "mnu_undo_Click", Nothing, EventArgs.Empty)
+        Aufruf(f, "mnu_redo_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("Lunge o. B.", f.TreeView1.Nodes(0).Nodes(1).Text)
     End Sub
 End Class
