@@ -19,7 +19,7 @@ Public Class DB_Backup_Restore
             BackupDialog.CheckPathExists = True
             BackupDialog.DefaultExt = BackupExtension
             BackupDialog.Filter = BackupName & "|*." & BackupExtension & "|Alle Dateien(*.*)|*.*"
-            BackupDialog.InitialDirectory = WSS.AppPath & "\db\"
+            BackupDialog.InitialDirectory = System.IO.Path.GetFullPath(WSS.AppPath & "\DB\")
             BackupDialog.Title = "Sicherungsdatei auswählen..."
 
             'Quell-Datei aussuchen lassen...
@@ -30,7 +30,7 @@ Public Class DB_Backup_Restore
                     If System.IO.File.Exists(BackupDialog.FileName) Then
                         ' The live database may not be picked as the backup target, since it would
                         ' be deleted and then read; case is ignored as in Windows paths.
-                        If LCase(BackupDialog.FileName) = LCase(WSS.AccessDB) Then
+                        If LCase(System.IO.Path.GetFullPath(BackupDialog.FileName)) = LCase(System.IO.Path.GetFullPath(WSS.AccessDB)) Then
                             Ok = False
                             MessageBox.Show("Bitte Sicherungsdatei auswählen", "Sichern", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Else
@@ -99,7 +99,7 @@ Public Class DB_Backup_Restore
             RestoreDialog.CheckPathExists = True
             RestoreDialog.DefaultExt = BackupExtension
             RestoreDialog.Filter = BackupName & "|*." & BackupExtension & "|Alle Dateien(*.*)|*.*"
-            RestoreDialog.InitialDirectory = WSS.AppPath & "\db\"
+            RestoreDialog.InitialDirectory = System.IO.Path.GetFullPath(WSS.AppPath & "\DB\")
             RestoreDialog.Multiselect = False
             RestoreDialog.Title = "Sicherungsdatei auswählen..."
 

@@ -200,7 +200,6 @@ Partial Public Class frm_update
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(490, 135)
-        Me.ControlBox = False
         Me.Controls.Add(Me.cmd_details)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Log_list2)
@@ -222,6 +221,7 @@ Partial Public Class frm_update
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Starke Berichte Update"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
 
     End Sub

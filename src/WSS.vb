@@ -269,8 +269,8 @@ Module WSS
     Public Function Is_Database_Updating() As Boolean
         'True, wenn Datenbank wird aktualisiert
         Try
-            ' If another process holds the marker file open, Kill throws and the result is True.
-            ' Otherwise a leftover marker is deleted and the result is False.
+            ' If the marker file cannot be locked because another process holds it, the result is
+            ' True. Otherwise a leftover marker is deleted and the result is False.
             If Dir(Updating_File_Name) = "" Then Return False
             If Not File_Can_Be_Locked(Updating_File_Name) Then Return True
             Kill(Updating_File_Name)

@@ -75,7 +75,6 @@ Partial Class frm_Connection
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(572, 198)
-        Me.ControlBox = False
         Me.Controls.Add(Me.lbl_msg)
         Me.Controls.Add(Me.cmd_default_db)
         Me.Controls.Add(Me.cmd_quit)
@@ -86,6 +85,7 @@ Partial Class frm_Connection
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Datenbank verbinden"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
 
     End Sub

@@ -80,7 +80,6 @@ Public Class frm_Connection
     Private Sub cmd_try_again_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_try_again.Click
         'erneut testen ob verbindung steht
         Me.Dispose()
-        Test_Connection()
     End Sub
 
 

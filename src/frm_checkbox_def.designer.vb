@@ -115,7 +115,6 @@ Partial Class frm_checkbox_def
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmd_cancel
         Me.ClientSize = New System.Drawing.Size(354, 199)
-        Me.ControlBox = False
         Me.Controls.Add(Me.txt_description)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.GroupBox1)
@@ -128,6 +127,7 @@ Partial Class frm_checkbox_def
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Eiganschaften von Kontrollkästchen"
+        Me.ControlBox = False
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)
 

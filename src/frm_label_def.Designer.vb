@@ -68,7 +68,6 @@ Partial Class frm_label_def
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmd_cancel
         Me.ClientSize = New System.Drawing.Size(312, 181)
-        Me.ControlBox = False
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.txt)
         Me.Controls.Add(Me.cmd_ok)
@@ -78,6 +77,7 @@ Partial Class frm_label_def
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Eigenschaften von Beschriftung"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
 
     End Sub

@@ -209,7 +209,6 @@ Partial Class frm_textbox_def
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmd_cancel
         Me.ClientSize = New System.Drawing.Size(536, 583)
-        Me.ControlBox = False
         Me.Controls.Add(Me.cmd_ok)
         Me.Controls.Add(Me.cmd_cancel)
         Me.Controls.Add(Me.GroupBox1)
@@ -218,6 +217,7 @@ Partial Class frm_textbox_def
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Eigenschaften von Textfeld"
+        Me.ControlBox = False
         Me.GroupBox1.ResumeLayout(False)
         Me.pan_text.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -118,7 +118,6 @@ Partial Class frm_txb_choice
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmd_cancel
         Me.ClientSize = New System.Drawing.Size(424, 413)
-        Me.ControlBox = False
         Me.Controls.Add(Me.cmd_ok)
         Me.Controls.Add(Me.cmd_cancel)
         Me.Controls.Add(Me.GridEX1)
@@ -128,6 +127,7 @@ Partial Class frm_txb_choice
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Textbaustein auswählen"
+        Me.ControlBox = False
         Me.GroupBox1.ResumeLayout(False)
         CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

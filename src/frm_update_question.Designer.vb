@@ -95,7 +95,6 @@ Partial Public Class frm_update_question
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(426, 207)
-        Me.ControlBox = False
         Me.Controls.Add(Me.check_all)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.cmd_old)
@@ -110,6 +109,7 @@ Partial Public Class frm_update_question
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Dortebex Berichte Update"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
 
     End Sub

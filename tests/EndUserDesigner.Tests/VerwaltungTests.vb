@@ -27,6 +27,22 @@ Public Class VerwaltungTests
         Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1"))
     End Sub
 
+    <Fact> Public Sub Verbindungsdialog_zeigt_nach_Wiederholen_wieder_und_endet_wie_gewaehlt()
+        Directory.CreateDirectory(Path.Combine(ordner, "config"))
+        File.WriteAllText(Path.Combine(ordner, "config", "datenbank.txt"), Path.Combine(ordner, "FEHLT.MDB") & vbCrLf)
+        Dim knoepfe As New Queue(Of String)({"&Wiederholen", "&Wiederholen", "&Programm beenden"})
+        Mit_Dialogen(Sub() Assert.False(DB_Connection.First_Connection()), Sub(f) Antwort(knoepfe.Dequeue())(f))
+        Assert.Empty(knoepfe)
+        Assert.True(DB_Connection.Quit)
+    End Sub
+
+    <Fact> Public Sub Verbindungsdialog_zeigt_seine_Knoepfe_ganz()
+        Dim frm As New frm_Connection
+        frm.Show()
+        Assert.InRange(frm.cmd_quit.Bottom, 0, frm.ClientSize.Height)
+        frm.Dispose()
+    End Sub
+
     <Fact> Public Sub Netzwerk_Datenbank_gilt_ab_dem_naechsten_Start()
         Directory.CreateDirectory(Path.Combine(ordner, "config"))
         Dim andere As String = Path.Combine(ordner, "ANDERE.MDB")
@@ -45,6 +61,22 @@ Public Class VerwaltungTests
         access_connection.Close()
         Assert.Equal(New String() {"Die Wiederherstellung wurde erfolgreich durchgeführt. Die Anwendung wird jetzt beendet."}, _
                      Mit_Dialogen(Sub() Assert.True(DB_Backup_Restore.DB_Restore(frm)), zip))
+        Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1"))
+    End Sub
+
+    <Fact> Public Sub Sicherung_oeffnet_im_DB_Ordner_und_lehnt_die_offene_Datenbank_ab()
+        Directory.CreateDirectory(Path.Combine(ordner, "DB"))
+        Dim offen As String = Path.Combine(ordner, "DB", "DATABASE.MDB")
+        File.Copy(WSS.AccessDB, offen)
+        WSS.AccessDB = WSS.AppPath & "\DB\DATABASE.MDB"
+        Dim gezeigt As String = Nothing
+        Assert.Equal(New String() {"Bitte Sicherungsdatei auswählen"}, Mit_Dialogen(Sub() Aufruf(New FrmMain, "mnu_db_backup_Click", Nothing, EventArgs.Empty), _
+            Sub(f)
+                If gezeigt IsNot Nothing OrElse f.GetType().Name <> "DialogForm" Then f.Close() : Return
+                gezeigt = Feld(GetType(FileDialog), "lastFolder").GetValue(Feld(f.GetType(), "owner").GetValue(f))
+                Antwort(offen)(f)
+            End Sub))
+        Assert.Equal(offen, Path.Combine(gezeigt, "DATABASE.MDB"))
         Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1"))
     End Sub
 
