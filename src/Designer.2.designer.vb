@@ -365,7 +365,7 @@ Partial Public Class Designer
         Me.tlbARToolbox.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
         Me.tlbARToolbox.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tbbPointer, Me.tbbLabel, Me.tbbTextBox, Me.tbbCheckBox, Me.tbbPicture, Me.tbbShape, Me.tbbLine, Me.tbbRichTextBox, Me.tbbSubreport, Me.tbbPageBreak, Me.tbbBarcode, Me._TIME_, Me._DATE_})
         Me.tlbARToolbox.Divider = False
-        Me.tlbARToolbox.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tlbARToolbox.Dock = System.Windows.Forms.DockStyle.Top
         Me.tlbARToolbox.DropDownArrows = True
         Me.tlbARToolbox.ImageList = Me.Imgtoolbox
         Me.tlbARToolbox.Location = New System.Drawing.Point(0, 16)

@@ -140,13 +140,13 @@ Partial Public Class Designer
                         propInfo = props.Find("Height", False)
                         ' Strips "cm" and divides by 2.54 so the grid's centimetre entry is stored
                         ' in inches on the control, e.g. "5.08cm" becomes 2.
-                        newValue = Single.Parse(e.ChangedItem.Value.Replace("cm", "") / 2.54)
+                        newValue = my_size.zoll_aus_cm(e.ChangedItem.Value)
 
                     Case "Width"
                         propInfo = props.Find("Width", False)
                         ' Same centimetre-to-inch conversion as Height, e.g. "2.54cm" gives a
                         ' width of 1.
-                        newValue = Single.Parse(e.ChangedItem.Value.Replace("cm", "") / 2.54)
+                        newValue = my_size.zoll_aus_cm(e.ChangedItem.Value)
 
                     Case Else
                         propInfo = props.Find(e.ChangedItem.Label, False)

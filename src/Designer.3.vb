@@ -325,6 +325,9 @@ Partial Public Class Designer
         Me.ResumeLayout()
     End Sub
     Private Sub tlbLayout_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbLayout.ButtonClick
+        ' A click on the toolbar leaves the keyboard focus on the design surface, where the Undo and
+        ' Redo keys act.
+        Designer1.Select()
         ' Every button on tlbLayout needs a Tag, because a button without one throws here.
         Me.executeLayoutAction(e.Button.Tag.ToString)
     End Sub

@@ -115,6 +115,7 @@ Partial Public Class Designer
                     ' A new field needs its column in the BERICHT table, so the table is recreated
                     ' from the layout.
                     db_functions.create_bericht_table(WSS.WSF.f_id, Designer1.Report)
+                    field_sequence = get_current_sequence()
                     ' Old field definitions are deleted before copying, otherwise each save would
                     ' add duplicate rows.
                     sql = "DELETE FROM T_FIELDEF WHERE rep_table = 'BERICHT_" & WSS.WSF.f_id & "'"
@@ -206,9 +207,11 @@ Partial Public Class Designer
                     Return False
                 End If
             End While
-            ' Clearing the sequence makes the next save_layout take the changed-fields path.
-            field_sequence = ""
+            db_functions.Get_Formular_info(WSS.WSF.f_id)
             db_functions.create_bericht_table(WSS.WSF.f_id, Designer1.Report)
+            ' The new table holds the current fields, so the next save_layout only recreates it
+            ' when they change.
+            field_sequence = get_current_sequence()
             Return True
         Catch ex As Exception
             MsgBox(rep_path + rep_file + vbCr + ex.Message + vbCr + ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler 2: Designer - Neues Formular")

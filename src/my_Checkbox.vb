@@ -13,11 +13,12 @@ Public Class my_Checkbox
     <Description("Objekt Höhe"), Bindable(False), [ReadOnly](False), Category("Textfeld Eigenschaften"), Browsable(True), DesignOnly(False), DefaultValue("1")> _
     Public Property Height() As String
         Get
-            Return If(_hText, (_Height * 2.54).ToString("0.00") + " cm")
+            If _hText <> "" Then Return _hText
+            Return (_Height * 2.54).ToString("0.00") + " cm"
         End Get
         Set(ByVal Value As String)
             Try
-                HeightAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                HeightAsSingle = my_size.zoll_aus_cm(Value)
                 _hText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Höhe", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -28,11 +29,12 @@ Public Class my_Checkbox
     <Browsable(True), DesignOnly(False), [ReadOnly](False), Description("Objekt Breite"), Category("Textfeld Eigenschaften"), DefaultValue("1"), Bindable(False)> _
     Public Property Width() As String
         Get
-            Return If(_wText, (_Width * 2.54).ToString("0.00") + " cm")
+            If _wText <> "" Then Return _wText
+            Return (_Width * 2.54).ToString("0.00") + " cm"
         End Get
         Set(ByVal Value As String)
             Try
-                WidthAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                WidthAsSingle = my_size.zoll_aus_cm(Value)
                 _wText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Breite", MessageBoxButtons.OK, MessageBoxIcon.Information)

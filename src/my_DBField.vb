@@ -12,11 +12,12 @@ Public Class my_DBField
     <Description("Objekt Höhe"), [ReadOnly](False), Bindable(False), Browsable(True), DesignOnly(False), DefaultValue("1"), Category("Textfeld Eigenschaften")> _
     Public Property Height() As String
         Get
-            Return If(_hText, (_Height * 2.54).ToString("0.00") + " cm")
+            If _hText <> "" Then Return _hText
+            Return (_Height * 2.54).ToString("0.00") + " cm"
         End Get
         Set(ByVal Value As String)
             Try
-                HeightAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                HeightAsSingle = my_size.zoll_aus_cm(Value)
                 _hText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Höhe", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -27,11 +28,12 @@ Public Class my_DBField
     <Bindable(False), Category("Textfeld Eigenschaften"), DesignOnly(False), Description("Objekt Breite"), [ReadOnly](False), Browsable(True), DefaultValue("1")> _
     Public Property Width() As String
         Get
-            Return If(_wText, (_Width * 2.54).ToString("0.00") + " cm")
+            If _wText <> "" Then Return _wText
+            Return (_Width * 2.54).ToString("0.00") + " cm"
         End Get
         Set(ByVal Value As String)
             Try
-                WidthAsSingle = Single.Parse(CStr(CDbl(Value.Replace("cm", "")) / 2.54))
+                WidthAsSingle = my_size.zoll_aus_cm(Value)
                 _wText = Value
             Catch ex As Exception
                 MessageBox.Show("Bitte geben Sie eine Zahl ein.", "Breite", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -78,8 +78,8 @@ Public Class FormularTests
             wurzel = wurzel.Parent
         Loop
         Dim breite = wurzel.GridItems.Cast(Of GridItem)().SelectMany(Function(g) If(g.GridItems.Count > 0, g.GridItems.Cast(Of GridItem)(), {g})).Single(Function(g) g.Label = "Width")
-        breite.GetType().GetMethod("SetValue", New Type() {GetType(Object), GetType(String).MakeByRefType()}).Invoke(breite, New Object() {"5", Nothing})
-        Assert.Equal(5 / 2.54, l.Width, 4)
+        breite.GetType().GetMethod("SetValue", New Type() {GetType(Object), GetType(String).MakeByRefType()}).Invoke(breite, New Object() {"1.5 cm", Nothing})
+        Assert.Equal(1.5 / 2.54, l.Width, 4)
         d.Dispose()
     End Sub
 
@@ -100,6 +100,40 @@ Public Class FormularTests
         Assert.Equal("0", Abfrage("select aktiv from T_FORMULAR where F_ID = ?", id))
         Assert.Equal("2|1|1", Abfrage("select version || '|' || aktiv || '|' || (select count(*) from T_FIELDEF where rep_table = ?) from T_FORMULAR where F_ID = ?", "BERICHT_" & WSS.WSF.f_id, WSS.WSF.f_id))
         Assert.Equal("0", one_shot_query("select count(TextBox3) from BERICHT_" & WSS.WSF.f_id))
+    End Sub
+
+    <Fact> Public Sub Neues_Formular_dreimal_speichern()
+        Dim d As Designer = Designer_fuer(0, "Brief")
+        Detail(d).Add(New AR.TextBox With {.Name = "TextBox1", .Text = "TextBox1"})
+        Speichern(d)
+        Dim id As Integer = WSS.WSF.f_id
+        Detail(d).Add(New AR.TextBox With {.Name = "TextBox2", .Text = "TextBox2"})
+        Assert.Equal("Formular Brief gespeichert", Speichern(d).Single())
+        Abfrage("insert into BERICHT_" & id & " (BID, TextBox2) values (1, ?)", "Befund")
+        Assert.Empty(Speichern(d))
+        d.Dispose()
+        Assert.Equal("Befund|2", Abfrage("select TextBox2 || '|' || (select KUNDENVERSION from T_FORMULAR where F_ID = ?) from BERICHT_" & id, id))
+        Assert.Contains("TextBox2", Abfrage("select F_DATA from T_FORMULAR where F_ID = ?", id))
+    End Sub
+
+    <Fact> Public Sub Werkzeugleiste_laesst_den_Fokus_auf_der_Entwurfsflaeche()
+        Dim d As Designer = Designer_fuer(0, "Brief")
+        d.tlbLayout.Focus()
+        Aufruf(d, "tlbLayout_ButtonClick", d.tlbLayout, New ToolBarButtonClickEventArgs(d.tbbundo))
+        Assert.Same(d.Designer1, d.ActiveControl)
+        d.Dispose()
+    End Sub
+
+    <Fact> Public Sub Werkzeugkasten_kommt_nach_dem_Oeffnen_zur_Ruhe()
+        Dim d As Designer = Designer_fuer(0, "Brief")
+        Dim n As Integer
+        AddHandler d.tlbARToolbox.SizeChanged, Sub()
+                                                   n += 1
+                                                   If n = 100 Then d.Panel1.SuspendLayout()
+                                               End Sub
+        Application.DoEvents()
+        d.Dispose()
+        Assert.InRange(n, 0, 10)
     End Sub
 
     <Fact> Public Sub Speichern_und_Schliessen_nach_Speichern_legt_keine_Kopie_an()
