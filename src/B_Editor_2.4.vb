@@ -55,9 +55,8 @@ Partial Public Class B_Editor_2
             ' stays empty.
             If neue_bericht = False Or als_vorlage = True Then
                 myuc.richtext.Text = c.Text
-                If c.Text <> "" Then
-                    ' CDate throws on text that is not a date; the error is shown and the field is
-                    ' not registered.
+                If IsDate(c.Text) Then
+                    ' Only text that is a valid date is loaded; other text leaves the date empty.
                     myuc.cmb_input_date.Value = CDate(c.Text)
                 Else
                     myuc.cmb_input_date.IsNullDate = True
@@ -241,7 +240,7 @@ Partial Public Class B_Editor_2
                     If Me.do_save(True) = False Then Exit Function
                     Return True
                 Else
-                    Me.do_save(False)
+                    If Me.do_save(False) = False Then Exit Function
                     Return True
                 End If
             Case Windows.Forms.DialogResult.No
@@ -418,14 +417,17 @@ Partial Public Class B_Editor_2
             Dim mySSclass As New clsSpellMe
             Dim myhtml As String
             mySSclass.InitializeMe()
-            ' The completion message is shown only if spellcheck is still True after SpellMe, so
-            ' SpellMe can silence it by clearing the flag.
-            WSS.spellcheck = True
-            myhtml = mySSclass.SpellMe(my_ctrl.richtext.Text)
-            ' An empty result keeps the original text.
-            If Not myhtml = "" Then my_ctrl.richtext.Text = myhtml
-            If WSS.spellcheck Then MsgBox("Korrektur beendet", MsgBoxStyle.Information + MsgBoxStyle.OKOnly)
-            mySSclass.abbrechen()
+            Try
+                ' The completion message is shown only if spellcheck is still True after SpellMe, so
+                ' SpellMe can silence it by clearing the flag.
+                WSS.spellcheck = True
+                myhtml = mySSclass.SpellMe(my_ctrl.richtext.Text)
+                ' An empty result keeps the original text.
+                If Not myhtml = "" Then my_ctrl.richtext.Text = myhtml
+                If WSS.spellcheck Then MsgBox("Korrektur beendet", MsgBoxStyle.Information + MsgBoxStyle.OKOnly)
+            Finally
+                mySSclass.abbrechen()
+            End Try
         Catch ex As Exception
             ' The spell check relies on Word interop, so errors point to the Word installation.
             MessageBox.Show(ex.Message & vbCr & ex.StackTrace & vbCr & "Bitte überprufen Sie die MS Word-Installation", "Rechtschreibprüfung (Text Korrektur)", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
