@@ -237,10 +237,10 @@ Partial Public Class B_Editor_2
         F.ShowDialog()
         ' The selection dialog may set WSC.patient_id. The combo is then reloaded on a new
         ' connection. ID > 1 keeps IDs 0 and 1 out of the list.
-        If WSC.patient_id > 0 Then cmb_patient.Value = WSC.patient_id
         New_Connection(False)
         sqlstring = "select ID, name, vorname, (name + ', ' + vorname) as DisplayMember from t_patients where aktiv = 1 AND ID > 1 order by name"
         JanusCombo_Fill_Oledb(access_connection, sqlstring, cmb_patient)
+        If WSC.patient_id > 0 Then cmb_patient.Value = WSC.patient_id
     End Sub
 
     Private Sub btn_list_doctor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_list_doctor.Click
@@ -250,11 +250,11 @@ Partial Public Class B_Editor_2
         F.Icon = doc_icon
         F.show_select_button = False
         F.ShowDialog()
-        If WSC.doctor_id > 0 Then cmb_doctor.Value = WSC.doctor_id
         New_Connection(False)
 
         sqlstring = "select ID, name, vorname, (name + ', ' + vorname) as DisplayMember from t_doctors where aktiv = 1 AND ID > 1 order by name"
         JanusCombo_Fill_Oledb(access_connection, sqlstring, cmb_doctor)
+        If WSC.doctor_id > 0 Then cmb_doctor.Value = WSC.doctor_id
     End Sub
 
     Private Sub btn_new_patient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_new_patient.Click
