@@ -121,16 +121,16 @@ Public Class DB_Backup_Restore
                 MyForm.Cursor = Cursors.WaitCursor
                 Application.DoEvents()
 
-                Dim UnZipFile As ZipInputStream = New ZipInputStream(System.IO.File.OpenRead(RestoreDialog.FileName))
+                Dim fname As String = WSS.AccessDB
+                Using UnZipFile As ZipInputStream = New ZipInputStream(System.IO.File.OpenRead(RestoreDialog.FileName))
                 Dim theEntry As ZipEntry
 
                 ' Only the first entry is read, and it is written to WSS.AccessDB whatever its
                 ' name.
                 theEntry = UnZipFile.GetNextEntry()
-                Dim fname As String = WSS.AccessDB
                 If Not theEntry Is Nothing Then
-                    ' FileMode.Create replaces the current database file.
-                    Dim streamWriter As New FileStream(fname, FileMode.Create)
+                    ' The entry is read into memory first and then replaces the current database file.
+                    Dim streamWriter As New MemoryStream()
                     Dim size As Integer
                     Dim data(2047) As Byte
                     ' The data is copied in 2048-byte blocks until Read returns 0.
@@ -142,9 +142,11 @@ Public Class DB_Backup_Restore
                             Exit While
                         End If
                     End While
+                    System.IO.File.WriteAllBytes(fname, streamWriter.ToArray())
                     streamWriter.Close()
                 End If
                 UnZipFile.Close()
+                End Using
 
                 ' With no entry in the zip, the database is left as it is, and this check passes
                 ' whenever it exists.
