@@ -209,7 +209,7 @@ Public Class DataConvert
 		If value = 0 Then
 			Return "Null"
 		Else
-			Return value.ToString
+			Return value.ToString(System.Globalization.CultureInfo.InvariantCulture)
 		End If
 	End Function
 
