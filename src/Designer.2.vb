@@ -251,9 +251,7 @@ Partial Public Class Designer
     End Sub
     Private Sub cnt_butbar_position_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cnt_butbar_position.Click
         tlbLayout.Visible = Not tlbLayout.Visible
-        ' Both toolbar toggles flip tlbReport, so its visibility depends on how often each has
-        ' been clicked.
-        tlbReport.Visible = Not tlbReport.Visible
+        ' Only the formatting toggle flips tlbReport.
         cnt_butbar_position.Checked = Not cnt_butbar_position.Checked
     End Sub
     Private Sub cnt_butbar_formatting_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cnt_butbar_formatting.Click
@@ -426,6 +424,7 @@ Partial Public Class Designer
         Dim prop As Object
         Dim pobjs() As Object
         Dim o1 As DataDynamics.ActiveReports.TextBox
+        Dim n As Integer
 
         ' Here cnt is the last selection index, not the count as in the toolbar routines: -1 means
         ' nothing is selected and 0 means exactly one control.
@@ -436,6 +435,7 @@ Partial Public Class Designer
 
         Try
             For i = 0 To Designer1.Selection.Count - 1
+                prop = Nothing
                 cobjs.SetValue(Designer1.Selection.Item(i), i)
                 Select Case db_functions.get_datadynamics_type(Designer1.Selection.Item(i))
                     Case DataDynamicsType.textbox
@@ -457,9 +457,11 @@ Partial Public Class Designer
                         prop = New my_Line
                 End Select
                 If Not prop Is Nothing Then
-                    pobjs.SetValue(prop, i)
+                    pobjs.SetValue(prop, n)
+                    n += 1
                 End If
             Next
+            ReDim Preserve pobjs(n - 1)
 
             If cnt < 0 Then
                 Exit Sub
