@@ -112,19 +112,19 @@ Partial Public Class Designer
                             If (cmbFontSize.Text = "") = False Then
                                 CType(Designer1.Selection(i), DataDynamics.ActiveReports.TextBox).Font = New Font(cmbFonts.Text, Long.Parse(cmbFontSize.Text))
                             Else
-                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.TextBox).Font = New Font(cmbFonts.Text, Long.Parse(Me.Font.Size.ToString))
+                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.TextBox).Font = New Font(cmbFonts.Text, Me.Font.Size)
                             End If
                         Case "DataDynamics.ActiveReports.Label"
                             If (cmbFontSize.Text = "") = False Then
                                 CType(Designer1.Selection(i), DataDynamics.ActiveReports.Label).Font = New Font(cmbFonts.Text, Long.Parse(cmbFontSize.Text))
                             Else
-                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.Label).Font = New Font(cmbFonts.Text, Long.Parse(Me.Font.Size.ToString))
+                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.Label).Font = New Font(cmbFonts.Text, Me.Font.Size)
                             End If
                         Case "DataDynamics.ActiveReports.CheckBox"
                             If (cmbFontSize.Text = "") = False Then
                                 CType(Designer1.Selection(i), DataDynamics.ActiveReports.CheckBox).Font = New Font(cmbFonts.Text, Long.Parse(cmbFontSize.Text))
                             Else
-                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.CheckBox).Font = New Font(cmbFonts.Text, Long.Parse(Me.Font.Size.ToString))
+                                CType(Designer1.Selection(i), DataDynamics.ActiveReports.CheckBox).Font = New Font(cmbFonts.Text, Me.Font.Size)
                             End If
                     End Select
                 End If
