@@ -51,8 +51,8 @@ Partial Public Class Designer
             If create_new_formular(1) Then
                 MsgBox("Formular " + WSS.WSF.title + " gespeichert", MsgBoxStyle.Information)
                 WSS.WSF.version = 1
+                copy_fieldef(0, WSS.WSF.f_id)
             End If
-            copy_fieldef(0, WSS.WSF.f_id)
             update_formular_flags(WSS.WSF.f_id)
 
         Catch ex As Exception
@@ -304,7 +304,7 @@ Partial Public Class Designer
             save_layout()
             Me.Close()
         Else
-            save_layout_as(False)
+            save_layout_as(WSS.WSF.title = "")
             ' An empty title means the save was not done, so the designer stays open.
             If WSS.WSF.title <> "" Then
                 Me.Close()
