@@ -42,11 +42,11 @@ Partial Public Class Designer
 
         Try
 
-            clear_formular()
-
             OFD.InitialDirectory = WSS.report_path
 
             If OFD.ShowDialog = DialogResult.OK Then
+
+                clear_formular()
 
                 Dim temp As New ActiveReport
                 Dim ms As MemoryStream
@@ -107,7 +107,7 @@ Partial Public Class Designer
 
     Private Sub export_formular()
         Try
-            If Designer1.Report.IsDirty Then
+            If Designer1.Report.IsDirty OrElse has_controls() Then
                 SFD.InitialDirectory = WSS.report_path
 
                 If SFD.ShowDialog = DialogResult.OK Then
@@ -125,6 +125,14 @@ Partial Public Class Designer
         End Try
     End Sub
 
+    Private Function has_controls() As Boolean
+        Dim sec As Section
+        For Each sec In Designer1.Report.Sections
+            If sec.Controls.Count > 0 Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub Patch_Arzt_Empfänger()
         Try
 
@@ -137,8 +145,10 @@ Partial Public Class Designer
                 For Each c In s.Controls
                     If c.DataField <> "" Then
                         c.DataField = Replace(c.DataField, "Arzt", "Empfänger")
-                        t = c
-                        t.Text = Replace(t.DataField, "Arzt", "Empfänger")
+                        If TypeOf c Is DataDynamics.ActiveReports.TextBox Then
+                            t = c
+                            t.Text = Replace(t.DataField, "Arzt", "Empfänger")
+                        End If
                     End If
                 Next
             Next
