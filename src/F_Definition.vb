@@ -21,6 +21,7 @@ Public Class F_Definition
         Else
             MsgBox("Es gibt kein feld zum bearbeiten !", 64)
             Me.Close()
+            Exit Function
         End If
         ' Reset after the first selection, which already raised SelectedIndexChanged, so the
         ' dialog opens unmodified.
