@@ -20,6 +20,7 @@ Public Class frm_fachbereich
     ''' them too.
     ''' </summary>
     Private Const TABLE As String = "T_FACHBEREIT"
+    Private save_failed As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -59,14 +60,18 @@ Public Class frm_fachbereich
             Exit Sub
         End If
 
+        save_failed = False
         If neu = True Then
             add_new_record()
         Else
             update_entry(Me.id)
         End If
 
-        ' Reached after a failed save as well, because add_new_record and update_entry catch their
-        ' own errors and only show a message.
+        ' add_new_record and update_entry catch their own errors and show a message; after a
+        ' failed save the dialog stays open so the input is kept.
+        If save_failed Then
+            Exit Sub
+        End If
         Close()
     End Sub
 
@@ -85,9 +90,10 @@ Public Class frm_fachbereich
             Dim arr As New ArrayList
             ' With True the list is ID, title, description.
             build_array(arr, True)
-            Call AddNew_Generic_Record(TABLE, arr, False)
+            save_failed = Not AddNew_Generic_Record(TABLE, arr, False)
 
         Catch ex As Exception
+            save_failed = True
             MsgBox(TABLE & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: add new record")
         End Try
 
@@ -103,9 +109,10 @@ Public Class frm_fachbereich
             ' Without the flag the list is only title and description; the row is chosen by the id
             ' passed separately.
             build_array(arr)
-            Call Update_Record(TABLE, arr, id)
+            save_failed = Not Update_Record(TABLE, arr, id)
 
         Catch ex As Exception
+            save_failed = True
             MsgBox(TABLE & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: update record")
         End Try
     End Sub
