@@ -488,6 +488,7 @@ Partial Public Class FrmMain
             End If
             vorschau.SetReport(tmp)
             vorschau.ShowDialog()
+            tmp.Dispose()
         Catch ex As Exception
             MsgBox(WSS.WSC.f_id & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Fehler: Bericht Vorschau")
 
@@ -547,6 +548,10 @@ Partial Public Class FrmMain
             ' Without a grid selection, pan_berichte.Tag = 1 deletes the report currently loaded
             ' in WSS.WSC.
             If (Not auch_unten) And (Me.pan_berichte.Tag = 1) Then
+                zahl = MsgBox("Wollen Sie diesen Bericht löschen?", MsgBoxStyle.YesNo Or MsgBoxStyle.OkOnly)
+                If zahl = MsgBoxResult.No Then
+                    Exit Sub
+                End If
                 geloescht += do_delete_berichte()
                 auch_unten = True
 
