@@ -290,7 +290,7 @@ Partial Public Class FrmMain
 
             ' Taken from the first selected row before any change and handed to extra_refresh,
             ' together with the row count.
-            CR_page = datagrid.SelectedItems(0).GetRow().Cells(0).Value
+            If datagrid.SelectedItems.Count > 0 Then CR_page = datagrid.SelectedItems(0).GetRow().Cells(0).Value
             anzahl = datagrid.RowCount
 
             If datagrid.Visible = True Then
@@ -450,6 +450,8 @@ Partial Public Class FrmMain
             Case stat.bericht
                 entspechung = "Bericht"
                 titel = "Neuer"
+                tb1_btn_vorschau.Enabled = False
+                tb1_btn_print.Enabled = False
                 If datagrid.RowCount > 0 Then
                     cm_preview.Enabled = True
                     tb1_btn_vorschau.Enabled = True
