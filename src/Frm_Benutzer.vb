@@ -37,7 +37,7 @@ Public Class Frm_Benutzer
             If neue Then
                 MsgBox("Kurzname schön benutzen", 48) : Return
             Else
-                If txt_kurzname.Text <> TEMP_BEN.kurzname Then
+                If LCase(txt_kurzname.Text) <> LCase(TEMP_BEN.kurzname) Then
                     MsgBox("Kurzname schön benutzen", 48) : Return
                 End If
             End If
