@@ -118,6 +118,8 @@ Public Class TextBoxEx
             Case DrawState.Normal
                 g.DrawRectangle(whitePen, rect.Left, rect.Top, rect.Width - 1, rect.Height - 1)
         End Select
+        whitePen.Dispose()
+        g.Dispose()
         'DC wieder freigeben.
         Call ReleaseDC(Me.Handle, hDC)
     End Sub
