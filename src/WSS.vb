@@ -206,10 +206,9 @@ Module WSS
         ' Without a saved layout the grid keeps its designer layout.
         If Dir(datei) = "" Then Exit Sub
         Try
-            Dim fs As IO.FileStream
-            fs = New IO.FileStream(datei, IO.FileMode.Open)
-            grid.LoadLayoutFile(fs)
-            fs.Close()
+            Using fs As New IO.FileStream(datei, IO.FileMode.Open)
+                grid.LoadLayoutFile(fs)
+            End Using
         Catch ex As Exception
             MsgBox(datei & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: Grid Layout laden")
         End Try
@@ -231,10 +230,10 @@ Module WSS
         Try
             ' Fails, giving False, if the file is missing, cannot be opened for read/write, or its
             ' first 100 bytes are already locked.
-            Dim TestStream As New IO.FileStream(The_File, IO.FileMode.Open)
-            TestStream.Lock(0, 100)
-            TestStream.Unlock(0, 100)
-            TestStream.Close()
+            Using TestStream As New IO.FileStream(The_File, IO.FileMode.Open)
+                TestStream.Lock(0, 100)
+                TestStream.Unlock(0, 100)
+            End Using
             Return True
         Catch ex As Exception
             Return False
@@ -299,11 +298,10 @@ Module WSS
             For Each ctl As DataDynamics.ActiveReports.ARControl In sec.Controls
                 ' Only TextBox controls are checked, so fields bound only to check boxes or labels
                 ' do not make a report count as using patient or recipient data.
-                If TypeOf ctl Is DataDynamics.ActiveReports.TextBox And ctl.DataField IsNot Nothing Then
+                If TypeOf ctl Is DataDynamics.ActiveReports.TextBox And ctl.DataField IsNot Nothing And ctl.DataField <> "" Then
                     ' InStr matches anywhere in the SQL text, case-sensitively, so a DataField
-                    ' that equals only part of an alias or a column name also counts. An empty but
-                    ' non-Nothing DataField always matches, because InStr returns 1 for an empty
-                    ' search string.
+                    ' that equals only part of an alias or a column name also counts. An empty
+                    ' DataField is skipped, because InStr returns 1 for an empty search string.
                     If InStr(sql, ctl.DataField, CompareMethod.Binary) Then
                         Return True
                     End If
