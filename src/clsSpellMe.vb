@@ -55,6 +55,13 @@ Public Class clsSpellMe
 		Try
 			' GetObject with no path attaches to a running Word and throws if none runs; only then
 			' is a new instance created and marked with mbKillMe.
+			If moApp IsNot Nothing Then
+				Try
+					Dim v As String = moApp.Version
+				Catch
+					moApp = Nothing
+				End Try
+			End If
 			moApp = GetObject(, "Word.Application")
 		Catch ex As Exception
 			If TypeName(moApp) = "Nothing" Then
@@ -74,11 +81,12 @@ Public Class clsSpellMe
 			Exit Function
 		End If
 
+		Dim mldoc As Word.Document = Nothing
+
 		Try
 			InitializeMe()
 
 			Dim mlPos As Integer
-			Dim mldoc As Word.Document
 			Dim mlNum As Integer
 			Dim mlNumGrammar As Integer
 			Dim maux As Integer
@@ -167,6 +175,14 @@ Public Class clsSpellMe
 				moApp.Visible = False
 			End If
 		Catch ex As Exception
+
+			If mldoc IsNot Nothing Then
+				Try
+					mldoc.Close(False)
+				Catch
+				End Try
+				mldoc = Nothing
+			End If
 
 			MessageBox.Show("Bitte überprufen Sie die MS Word-Installation", "Rechtschreibprüfung", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			WSS.spellcheck = False
