@@ -182,7 +182,7 @@ Module db_functions
                     i = 0
                     For Each item As String In tbl
                         If i = 0 Then
-                            sql_select.Append("FROM ")
+                            sql_select.Append(" FROM ")
                         Else
                             sql_select.Append(" , ")
                         End If
@@ -664,10 +664,10 @@ Module db_functions
 	End Function
 
 	Public Function Update_Formular(ByVal F_ID As Integer, ByRef rpt As ActiveReport) As Boolean
+		Dim con As New OleDbConnection(WSS.connstring)
 		Try
 			Dim table As String = "T_FORMULAR"
 			Dim f_data As String
-			Dim con As New OleDbConnection(WSS.connstring)
 			Dim cmd As New OleDbCommand
 			con.ConnectionString = WSS.connstring
 			con.Open()
@@ -711,6 +711,8 @@ Module db_functions
 			MsgBox("Formular ID = " & F_ID & vbCr & ex.Message & vbCr & ex.StackTrace, _
 			  MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, _
 			  "Fehler: Formular Update")
+		Finally
+			con.Close()
 		End Try
 
     End Function
@@ -814,8 +816,8 @@ Module db_functions
 	End Function
 
     Public Function AddNew_Generic_Record(ByVal table As String, ByVal arr As ArrayList, Optional ByVal Ignore_Error As Boolean = False) As Boolean
+        Dim con As New OleDbConnection(WSS.connstring)
         Try
-            Dim con As New OleDbConnection(WSS.connstring)
             Dim cmd As New OleDbCommand
             con.ConnectionString = WSS.connstring
             con.Open()
@@ -852,6 +854,8 @@ Module db_functions
             MsgBox(table & vbCr & ex.Message & vbCr & ex.StackTrace, _
               MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, _
               "Fehler: Neu Eintrag (Allgemein)" & table)
+        Finally
+            con.Close()
         End Try
 
     End Function
@@ -865,11 +869,12 @@ Module db_functions
 		Try
 			con.ConnectionString = WSS.connstring
 			con.Open()
-			cmd.CommandText = "select * from " & table
+			cmd.CommandText = "select * from " & table & " where BID = " & BID
 			cmd.Connection = con
 			Dim da As New OleDbDataAdapter(cmd.CommandText, con)
 			Dim ds As New DataSet
-			da.FillSchema(ds, SchemaType.Source, table)
+			da.Fill(ds, table)
+			row_nr = ds.Tables(table).Rows.Count
 			Dim drow As DataRow = ds.Tables(table).Rows(row_nr - 1)
 			Dim i As Integer
 			For i = 0 To arr.Count - 1
@@ -877,7 +882,7 @@ Module db_functions
 			Next
 			Dim builder As OleDbCommandBuilder = New OleDbCommandBuilder(da)
 			da.Update(ds, table)
-			contact_mode.Close()
+			If Not contact_mode Is Nothing Then contact_mode.Close()
 			con.Close()
 			Return True
 		Catch ex As Exception
@@ -1119,6 +1124,7 @@ Module db_functions
 			dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 		Catch ex As Exception
 			MsgBox(ex.Message & vbCr & ex.StackTrace & vbCr & "pfad= " & WSS.AccessDB & vbCr & "sql= " & sql, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Fehler: SQL Query")
+			con.Close()
 			Return dr
 		Finally
 			cmd = Nothing
@@ -1159,7 +1165,7 @@ Module db_functions
 		Catch ex As Exception
 			MsgBox(sql.ToString & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Fehler: Wert einfügen")
 		End Try
-		dr.Close()
+		If Not dr Is Nothing Then dr.Close()
 	End Function
 #Region "Hashtable"
 	Public Sub Get_Benutzer_Info(ByVal ID As Integer, ByRef TEMP_BEN As BEN_info)
@@ -1330,7 +1336,7 @@ Module db_functions
 				End Select
 
 				If subnode.Tag <> "" Then
-					line.Append(" code=" & dd & subnode.Tag & dd)
+					line.Append(" code=" & dd & Replace_Escape(subnode.Tag) & dd)
 				End If
 				line.Insert(0, "<item text = ")
 				line.Insert(0, tabs_s)
