@@ -104,8 +104,12 @@ Public Class ButtonBarBase
             ' Text is measured wrapped to the bar's inner width, at most 100 pixels high.
             Dim sz_bound As New System.Drawing.SizeF(Width - 2, 100)
             Dim sz_string As System.Drawing.SizeF = g.MeasureString(m_MouseButton.Text, Font, sz_bound)
+            g.Dispose()
 
             ' Make a TextBox to edit the text
+            If m_TextBox IsNot Nothing Then
+                m_TextBox.Dispose()
+            End If
             m_TextBox = New ButtonBarTextBox(m_MouseButton.Text)
 
             m_TextBox.MaxLength = MaxTextLength
