@@ -16,7 +16,9 @@ Public Class frm_checkbox_def
 
     Private Sub cmd_ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_ok.Click
         If rad_left.Checked = True Then
-            Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft
+            If Not (Me.MyCheckbox.CheckAlignment = ContentAlignment.TopLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.BottomLeft) Then
+                Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft
+            End If
         Else
             Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleRight
         End If
@@ -34,9 +36,9 @@ Public Class frm_checkbox_def
             Me.txt_title.Select()
             Me.txt_title.SelectAll()
         End If
-        ' Any other alignment shows as right, and OK then writes MiddleRight, so TopLeft becomes
-        ' MiddleRight.
-        If Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft Then
+        ' Any left alignment shows as left and is kept; any other alignment shows as right, and OK
+        ' then writes MiddleRight.
+        If Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.TopLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.BottomLeft Then
             Me.rad_left.Checked = True
         Else
             Me.rad_right.Checked = True
