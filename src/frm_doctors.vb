@@ -2,6 +2,7 @@ Public Class frm_doctors
     Public id As Integer
     Public neu As Boolean 'Neu?
     Private Const TABLE = "T_DOCTORS"
+    Private save_failed As Boolean
 
     Public Sub stammdaten_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sql As String
@@ -31,13 +32,15 @@ Public Class frm_doctors
             MsgBox("Feld Telefon ist leer", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
+        save_failed = False
         If neu Then
             add_new_record()
         Else
             update_entry(id)
         End If
-        ' Save errors are caught and shown inside add_new_record and update_entry and not passed
-        ' back, so the dialog closes either way.
+        ' Save errors are caught and shown inside add_new_record and update_entry; on failure
+        ' the dialog stays open so the input can be saved again.
+        If save_failed Then Exit Sub
         Me.Close()
     End Sub
 
@@ -50,9 +53,10 @@ Public Class frm_doctors
         Try
             Dim arr As New ArrayList
             build_array(arr, True)
-            AddNew_Generic_Record(TABLE, arr, False)
+            save_failed = Not AddNew_Generic_Record(TABLE, arr, False)
         Catch ex As Exception
             MsgBox(TABLE & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: add new record")
+            save_failed = True
         End Try
     End Sub
 
@@ -60,9 +64,10 @@ Public Class frm_doctors
         Try
             Dim arr As New ArrayList
             build_array(arr, False)
-            Update_Record(TABLE, arr, id)
+            save_failed = Not Update_Record(TABLE, arr, id)
         Catch ex As Exception
             MsgBox(TABLE & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: update record")
+            save_failed = True
         End Try
     End Sub
     ''' <summary>
@@ -141,10 +146,11 @@ Public Class frm_doctors
 
 
             End While
-            reader.Close()
             ' Fehlermeldung anzeigen
         Catch ex As Exception
             MsgBox(sql & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: fill fields")
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
 
