@@ -40,6 +40,8 @@ Public Class frm_groups
         Catch ex As Exception
             ' The query text is shown with the error so the failing statement can be seen.
             MsgBox(sql_query & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: Formulargruppe Liste aktualisieren")
+        Finally
+            If scnn IsNot Nothing Then scnn.Dispose()
         End Try
     End Sub
 
@@ -68,12 +70,12 @@ Public Class frm_groups
             End If
 
             ' The check is case-insensitive and runs against the grid rows loaded at the last
-            ' refresh. The row being edited is included, so a name that differs from another
-            ' group's only in case is rejected.
+            ' refresh. The row being edited is skipped, so its own name may change case, while a
+            ' name that differs from another group's only in case is rejected.
             For Each gridrow As Janus.Windows.GridEX.GridEXRow In datagrid.GetRows
                 Dim tmp_text As String
                 tmp_text = CType(gridrow.Cells(1).Value, String)
-                If LCase(new_text) = LCase(tmp_text) Then
+                If LCase(new_text) = LCase(tmp_text) AndAlso CType(gridrow.Cells(0).Value, Integer) <> group_id Then
                     MsgBox("Dieser Gruppenname existiert schon", MsgBoxStyle.Exclamation, "Add new group")
                     Exit Sub
                 End If
