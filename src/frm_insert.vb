@@ -14,6 +14,8 @@ Partial Public Class frm_insert
     ''' keys ignore case, and the ID column is never in it.
     ''' </summary>
     Private ht As New Collection
+    ' Set when the last save to the database did not succeed, so the form stays open.
+    Private save_failed As Boolean
 
     Public Enum ftype
         label
@@ -192,7 +194,7 @@ Partial Public Class frm_insert
                 Next
 
                 Call add_new_record()
-                Me.Close()
+                If Not save_failed Then Me.Close()
 
             ' Clears every field and enables the container again, so another record can be entered
             ' as an insert.
@@ -256,7 +258,7 @@ Partial Public Class frm_insert
                 End Select
 
                 Call update_entry(id)
-                Me.Close()
+                If Not save_failed Then Me.Close()
 
         End Select
 
@@ -391,8 +393,9 @@ Partial Public Class frm_insert
         Try
             Dim arr As New ArrayList
             Call build_array(arr)
-            Call db_functions.AddNew_Record(table, arr)
+            save_failed = Not db_functions.AddNew_Record(table, arr)
         Catch e As System.Exception
+            save_failed = True
             MsgBox(table & vbCr & e.Message & vbCr & e.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: add new record")
         End Try
     End Sub
@@ -423,8 +426,9 @@ Partial Public Class frm_insert
         Try
             Dim arr As New ArrayList
             Call build_array(arr)
-            Call db_functions.Update_Record(table, arr, id)
+            save_failed = Not db_functions.Update_Record(table, arr, id)
         Catch e As System.Exception
+            save_failed = True
             MsgBox(table & vbCr & id & vbCr & e.Message & vbCr & e.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: update record")
         End Try
     End Sub
