@@ -113,6 +113,7 @@ Public Class frm_organisieren
     ''' SelectedIndexChanged, which calls fill_list, which looks up the group id in HT.
     ''' </summary>
     Private Sub init_combo()
+        Dim tag1 As Object = CB1.Tag
         HT.Clear()
         CB1.Items.Clear()
         db_functions.fill_object_with_values(CB1, "select distinct desc_group from t_descgroup")
@@ -132,12 +133,12 @@ Public Class frm_organisieren
         If CB1.Items.Count > 0 Then
             ' A Tag of Nothing compares equal to "" in VB, so a combo that was never filled falls
             ' back to the first group.
-            If CB1.Tag <> "" Then
-                CB1.SelectedItem = CB1.Tag
+            If tag1 <> "" AndAlso CB1.Items.Contains(tag1) Then
+                CB1.SelectedItem = tag1
             Else
                 CB1.SelectedIndex = 0
             End If
-            If CB2.Tag <> "" Then
+            If CB2.Tag <> "" AndAlso CB2.Items.Contains(CB2.Tag) Then
                 CB2.SelectedItem = CB2.Tag
             Else
                 CB2.SelectedIndex = 0
@@ -205,6 +206,7 @@ Public Class frm_organisieren
             st.Append(DR.GetValue(0) & Space(100) & "##" & DR.GetValue(1))
             LB.Items.Add(st.ToString)
         End While
+        DR.Close()
         LB.Refresh()
 
 
