@@ -9,6 +9,8 @@ Partial Public Class frm_patients
 
     Private Const TABLE As String = "T_PATIENTS"
 
+    Private save_failed As Boolean
+
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -46,6 +48,7 @@ Partial Public Class frm_patients
             Return
         End If
 
+        save_failed = False
         If neu Then
             add_new_record()
         Else
@@ -53,7 +56,8 @@ Partial Public Class frm_patients
         End If
 
 
-        ' Save errors are shown inside the save methods, so the form closes either way.
+        ' Save errors are shown inside the save methods; the form stays open when saving failed.
+        If save_failed Then Return
         Me.Close()
 
     End Sub
@@ -81,8 +85,9 @@ Partial Public Class frm_patients
 
             arr = New ArrayList()
             build_array(arr, True)
-            AddNew_Generic_Record(TABLE, arr, False)
+            save_failed = Not AddNew_Generic_Record(TABLE, arr, False)
         Catch ex As Exception
+            save_failed = True
             MsgBox("T_PATIENTS" & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: add new record")
         End Try
 
@@ -113,8 +118,9 @@ Partial Public Class frm_patients
         Try
             Dim arr As New ArrayList()
             build_array(arr, False)
-            Update_Record(TABLE, arr, id)
+            save_failed = Not Update_Record(TABLE, arr, id)
         Catch ex As Exception
+            save_failed = True
             MsgBox("T_PATIENTS" & vbCr & id & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: update record")
         End Try
 
@@ -204,6 +210,8 @@ Partial Public Class frm_patients
 
         Catch ex As Exception
             MsgBox(sql & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: fill fields")
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
         End Try
 
     End Sub
