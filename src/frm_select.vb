@@ -178,6 +178,8 @@ Public Class frm_select
                 form_to_call = New frm_doctors()
         End Select
 
+        If form_to_call Is Nothing Then Exit Sub
+
         'Pass form parameters and call form
         form_to_call.neu = True
         form_to_call.ShowDialog()
@@ -204,7 +206,7 @@ Public Class frm_select
     ''' </summary>
     Private Sub get_id()
 
-        If datagrid.RowCount > 0 Then
+        If datagrid.RowCount > 0 AndAlso datagrid.SelectedItems.Count > 0 AndAlso datagrid.SelectedItems(0).GetRow.Cells(0).Text <> "" Then
 
             Dim i As Integer = datagrid.SelectedItems(0).GetRow.Cells(0).Text
             If Not WSC Is Nothing Then
@@ -371,7 +373,19 @@ Public Class frm_select
             'Default for most entries
             Dim top As Integer = 100
 
-            sql_ = sql & " where id = " & id
+            sql_ = sql
+            Dim order_part As String = ""
+            Dim order_pos As Integer = sql_.ToUpper.IndexOf(" ORDER BY ")
+            If order_pos >= 0 Then
+                order_part = sql_.Substring(order_pos)
+                sql_ = sql_.Substring(0, order_pos)
+            End If
+            If sql_.ToUpper.IndexOf(" WHERE ") >= 0 Then
+                sql_ = sql_ & " and " & table & ".id = " & id
+            Else
+                sql_ = sql_ & " where " & table & ".id = " & id
+            End If
+            sql_ = sql_ & order_part
             my_reader = sql_query(sql_, my_reader)
 
             While my_reader.Read
@@ -391,6 +405,8 @@ Public Class frm_select
         Catch e As Exception
 
             MsgBox(sql_ & vbCr & e.Message & vbCr & e.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: fill fields")
+        Finally
+            If Not my_reader Is Nothing AndAlso Not my_reader.IsClosed Then my_reader.Close()
         End Try
     End Sub
 
