@@ -78,7 +78,7 @@ Public Class my_properties
         End Set
     End Property
 
-    <DesignOnly(False), Category("Allgemein"), Description("Objekt Height"), DefaultValue("True"), Bindable(False), [ReadOnly](False), Browsable(True)> _
+    <DesignOnly(False), Category("Allgemein"), Description("Objekt Height"), DefaultValue(0), Bindable(False), [ReadOnly](False), Browsable(True)> _
     Public Property Height() As Integer
         Get
             Return _Height
