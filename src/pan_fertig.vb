@@ -46,8 +46,8 @@ Public Class pan_fertig
         Try
             Dim Tab As String = "T_CROSS"
             sqlout = "update T_CROSS set status = '" + CStr(bs) + "' where ID = " + CStr(WSC.CR_ID)
+            If db_functions.sql_cmd(sqlout.ToString, False) IsNot Nothing Then Return 0
             WSC.status = bs
-            db_functions.sql_cmd(sqlout.ToString, False)
             Return 1
         Catch ex As Exception
             MsgBox(sqlout + Chr(13) + ex.Message + Chr(13) + ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler 3: Bericht Status änderung")
