@@ -40,6 +40,7 @@ Public Class pan_preview
         Catch ex As Exception
             MsgBox(report_name & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "show_formular")
         End Try
+        Viewer1.Enabled = True
 
     End Sub
     Private Sub show_berichte()
@@ -56,6 +57,7 @@ Public Class pan_preview
         ' A running report is stopped and replaced before a new layout is loaded into it.
         If rpt.State = DataDynamics.ActiveReports.ActiveReport.ReportState.ejRunning Then
             rpt.Stop()
+            rpt.Dispose()
             rpt = Nothing
             rpt = New DataDynamics.ActiveReports.ActiveReport
         End If
@@ -111,14 +113,14 @@ Public Class pan_preview
             Dim ms As New System.IO.MemoryStream
             rpt.SaveLayout(ms)
             ms.Position = 0
+            ' The previous instance is released and a fresh one is used, so one already run is not reused.
+            rpt2.Dispose()
+            rpt2 = New DataDynamics.ActiveReports.ActiveReport
             rpt2.LoadLayout(ms)
             ms.Close()
             rpt2.Document.Printer.PrinterName = ""
             rpt2.Run(False)
             Viewer1.Document = rpt2.Document
-            rpt2.Dispose()
-            ' A fresh instance so the next call does not reuse the one already run.
-            rpt2 = New DataDynamics.ActiveReports.ActiveReport
         Catch ex As Exception
             MsgBox(ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "run_report")
         End Try
@@ -172,7 +174,7 @@ Public Class pan_preview
             Try
                 rpt2 = New DataDynamics.ActiveReports.ActiveReport
             Catch ex2 As Exception
-                MsgBox(ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "show_berichte_from_editor - new rpt2")
+                MsgBox(ex2.Message & Chr(13) & ex2.StackTrace, MsgBoxStyle.Exclamation, "show_berichte_from_editor - new rpt2")
             End Try
 
 
@@ -238,6 +240,7 @@ Public Class pan_preview
     Public Sub remove_rect(ByRef obj As DataDynamics.ActiveReports.ARControl)
         If obj Is Nothing Then Exit Sub
         Dim sec As DataDynamics.ActiveReports.Section = obj.Parent
+        If Not myshape Is Nothing Then sec = CType(myshape.Parent, DataDynamics.ActiveReports.Section)
         sec.Controls.Remove(myshape)
         myshape = Nothing
         sec.Controls.Remove(mylabel)
