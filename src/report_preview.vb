@@ -93,6 +93,7 @@ Public Class Report_Preview
                         ' nonzero value.
                         WSS.WSC.retval = 0
                         aa.ShowDialog()
+                        aa.Dispose()
                         If WSS.WSC.retval = 0 Then Exit Sub
                 End Select
             End If
@@ -109,6 +110,7 @@ Public Class Report_Preview
         If m_rpt Is Nothing Then
             MsgBox("Das Dokument ist leer !", MsgBoxStyle.Exclamation)
             Me.Close()
+            Exit Sub
         End If
 
         ' Set before showReport runs the report, so the rendered pages carry the watermark.
