@@ -8,8 +8,10 @@ Public Class spell_check
     Private objWord, objTempDoc As Object
 
     Public Function close_word()
-        objWord.ActiveDocument.Close()
+        If objWord Is Nothing Then Exit Function
+        If objWord.Documents.Count > 0 Then objWord.ActiveDocument.Close()
         objWord.Quit()
+        objWord = Nothing
     End Function
 
     Public Function SpellOrGrammarCheck(ByVal blnSpellOnly As Boolean, ByVal testo As String) As String
@@ -77,11 +79,20 @@ Public Class spell_check
             objWord.WindowState = 1
 
             objWord.Quit()
+            objWord = Nothing
             Return strReturn
         Catch er As Runtime.InteropServices.COMException
             MsgBox("Bitte überprufen Sie die MS Word-Installation" & vbCr & er.Message & vbCr & er.Source, MsgBoxStyle.Exclamation, "Fehler: Spell Checker")
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: Grammar check")
+        Finally
+            If objWord IsNot Nothing Then
+                Try
+                    objWord.Quit(0)
+                Catch
+                End Try
+                objWord = Nothing
+            End If
         End Try
     End Function
 End Class
