@@ -126,6 +126,9 @@ Public Class test
 
     Private Sub table_list_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles table_list.SelectedIndexChanged
 
+        If Me.table_list.SelectedItem Is Nothing Then
+            Exit Sub
+        End If
         Me.update_field_list()
     End Sub
 
@@ -234,13 +237,17 @@ Public Class test
             sb.Append(item.ToString + " , ")
         Next
         ' Drops the trailing " , ". With fields a.x and b.y this yields "SELECT a.x , b.y FROM a ,
-        ' b". Assumes at least one field and one table were added.
-        sb.Length = sb.Length - 3
+        ' b". The separator is only dropped when at least one item was appended.
+        If Me.arr_sql_field.Count > 0 Then
+            sb.Length = sb.Length - 3
+        End If
         sb.Append(" FROM ")
         For Each item In Me.arr_sql_table
             sb.Append(item.ToString + " , ")
         Next
-        sb.Length = sb.Length - 3
+        If Me.arr_sql_table.Count > 0 Then
+            sb.Length = sb.Length - 3
+        End If
         Me.txt_sql.Text = sb.ToString
     End Sub
 
