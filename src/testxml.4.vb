@@ -116,7 +116,7 @@ Partial Public Class testxml
         Try
             tmp_ID = WSS.TXB.ID
             ' The ID is cleared so that a value above 0 after the dialog can only come from a row
-            ' picked in frm_select. The old ID is put back on both paths.
+            ' picked in frm_select. The old ID is put back when no row is picked or the tree is not TreeView1.
             WSS.TXB.ID = 0
             hash.Clear()
             Dim txb_frm As New frm_select
@@ -133,8 +133,9 @@ Partial Public Class testxml
                 ' must call BeginUpdate first.
                 TreeView1.BeginUpdate()
                 System.Windows.Forms.Application.DoEvents()
+                If tree Is TreeView1 Then get_Textbaustein_info(WSS.TXB.ID)
                 do_load_textbaustein(tree, hash)
-                WSS.TXB.ID = tmp_ID
+                If tree IsNot TreeView1 Then WSS.TXB.ID = tmp_ID
                 Return True
             Else
                 WSS.TXB.ID = tmp_ID
@@ -153,18 +154,19 @@ Partial Public Class testxml
             file = WSS.AppPath & "\" & WSS.TXB.ID.ToString
             db_file.read_txb_from_DB(file, WSS.TXB.ID)
             db_functions.XML_To_Tree(tree, file, hash)
-            Kill(file)
             Me.Text = "Textbaustein: " & WSS.TXB.name
-            Me.Cursor = Cursors.Default
-            TreeView1.Cursor = Cursors.Arrow
-            TreeView1.EndUpdate()
-            System.Windows.Forms.Application.DoEvents()
             undo_init()
             If WSS.intern_use Then
                 count_nodes()
             End If
         Catch ex As Exception
             MsgBox(file & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: DB Textbaustein laden")
+        Finally
+            If System.IO.File.Exists(file) Then Kill(file)
+            Me.Cursor = Cursors.Default
+            TreeView1.Cursor = Cursors.Arrow
+            TreeView1.EndUpdate()
+            System.Windows.Forms.Application.DoEvents()
         End Try
     End Sub 'do_load_textbaustein
 
@@ -329,6 +331,7 @@ Partial Public Class testxml
         End If
         Select Case action
             Case "REPLACE"
+                If TreeView1.SelectedNode Is Nothing Then Exit Select
                 If tool2.ch_match Then 'se si cerca MATCHING CASE
                     If tool2.ch_whole Then ' se si cerca STRINGA TOTALE
                         If TreeView1.SelectedNode.Text = tool2.CB_text Then
