@@ -323,7 +323,6 @@ Partial Public Class testxml
 		Dim cs As New clsSpellMe
 		cs.InitializeMe()
 		node_text.Text = cs.SpellMe(node_text.Text)
-		spellcheck = True
 		If spellcheck Then MsgBox("Rechtschreibprüfung beendet", MsgBoxStyle.Information, )
 	End Sub
 
