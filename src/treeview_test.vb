@@ -16,7 +16,10 @@ Public Class treeview_test
         myfield.myuserdata = "test userdata"
 
         Dim report As New DataDynamics.ActiveReports.ActiveReport
-        report.SaveLayout("C:\DEVUSER\VB_NET\myprojects\UC\ActiveReports\EndUserDesigner\bin\Reports\test.rpx")
+        Dim reportPath As String = "C:\DEVUSER\VB_NET\myprojects\UC\ActiveReports\EndUserDesigner\bin\Reports\test.rpx"
+        If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(reportPath)) AndAlso Not System.IO.File.Exists(reportPath) Then
+            report.SaveLayout(reportPath)
+        End If
 
 
     End Sub
