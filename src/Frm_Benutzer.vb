@@ -2,6 +2,7 @@ Public Class Frm_Benutzer
     Public TEMP_BEN As BEN_info = New BEN_info
     Public neue As Boolean
     Private loading As Boolean = True
+    Private save_failed As Boolean
 
     Private Sub Frm_Benutzer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Not neue Then
@@ -67,10 +68,10 @@ Public Class Frm_Benutzer
 
         If neue Then
             add_ben()
-            Me.Close()
+            If Not save_failed Then Me.Close()
         Else
             update_ben(TEMP_BEN.ID)
-            Me.Close()
+            If Not save_failed Then Me.Close()
         End If
 
     End Sub
@@ -162,11 +163,13 @@ Public Class Frm_Benutzer
         Try
             Dim arr As New ArrayList
             build_array(arr)
-            AddNew_Generic_Record(tabelle, arr, False)
+            save_failed = Not AddNew_Generic_Record(tabelle, arr, False)
+            If save_failed Then Return
             temp = "Select MAX (ID) from T_BENUTZER"
             TEMP_BEN.ID = one_shot_query(temp, False)
             Save_Default_Zugriff(TEMP_BEN.ID)
         Catch ex As Exception
+            save_failed = True
             MsgBox(temp & vbCr & ex.Message & vbCr & ex.StackTrace, 48, "Fehler: Datenbank - Neuer Benutzer") : Return
         End Try
     End Sub
@@ -216,9 +219,10 @@ Public Class Frm_Benutzer
         Try
             Dim arr As New ArrayList
             build_array(arr)
-            Update_Record(tabelle, arr, id)
+            save_failed = Not Update_Record(tabelle, arr, id)
             get_ben(id)
         Catch ex As Exception
+            save_failed = True
             MsgBox(id & vbCr & ex.Message & vbCr & ex.StackTrace, 48, "Fehler: Datenbank - Update Benutzer") : Return
         End Try
     End Sub
