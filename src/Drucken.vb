@@ -83,10 +83,9 @@ Public Class Drucken
             cmd.Length = 0
             cmd.Append("update T_CROSS set status = '" & st & "' where ID = " & WSS.WSC.CR_ID)
 
-            ' The status in memory changes before the update runs, so it stays changed if the
-            ' update throws.
+            ' The status in memory changes only after the update succeeded.
+            If db_functions.sql_cmd(cmd.ToString, False) IsNot Nothing Then Return 0
             WSS.WSC.status = st
-            db_functions.sql_cmd(cmd.ToString, False)
             res = 1
         Catch ex As Exception
             MsgBox(cmd.ToString & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: status ändern")

@@ -367,10 +367,9 @@ Partial Public Class FrmMain
 
             strSQL.Length = 0
             strSQL.Append("update T_CROSS set status = '" & bs & "' where ID = " & WSS.WSC.CR_ID)
-            ' The cached status is set before the SQL runs, so it already shows bs even if the
-            ' update then fails.
+            ' The cached status is set only after the update succeeded.
+            If sql_cmd(strSQL.ToString, False) IsNot Nothing Then Return 0
             WSS.WSC.status = bs
-            sql_cmd(strSQL.ToString, False)
             Return 1
         Catch ex As Exception
             MsgBox(Uni_id & vbCr & strSQL.ToString & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler 2: Bericht Status änderung")
