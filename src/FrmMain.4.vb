@@ -446,6 +446,7 @@ Partial Public Class FrmMain
             vorschau.SetReport(tmp_report)
             vorschau.designer = True
             vorschau.ShowDialog()
+            vorschau.Dispose()
             ' The report is disposed once the modal preview has closed.
             tmp_report.Dispose()
         Catch ex As Exception
@@ -488,6 +489,7 @@ Partial Public Class FrmMain
             End If
             vorschau.SetReport(tmp)
             vorschau.ShowDialog()
+            vorschau.Dispose()
             tmp.Dispose()
         Catch ex As Exception
             MsgBox(WSS.WSC.f_id & Chr(13) & ex.Message & Chr(13) & ex.StackTrace, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Fehler: Bericht Vorschau")

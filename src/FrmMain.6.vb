@@ -174,6 +174,7 @@ Partial Public Class FrmMain
                         ' is printed.
                         WSC.retval = 0
                         druck.ShowDialog()
+                        druck.Dispose()
                         If WSC.retval = 0 Then Exit Sub
                         db_functions.Print_Report(True, True)
 
