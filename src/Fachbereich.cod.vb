@@ -161,9 +161,10 @@ Public Class frm_fachbereich
                 txt_title.Text = reader("title").ToString
                 txt_desc.Text = reader("description").ToString
             Loop
-            reader.Close()
         Catch ex As Exception
             MsgBox(sql & vbCr & ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: fill fields")
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
 

@@ -297,6 +297,8 @@ Public Class frm_select
 
         Catch e As Exception
             MsgBox(sql & vbCr & e.Message & vbCr & e.StackTrace, MsgBoxStyle.Exclamation, "Fehler: frm_select: grid_refresh")
+        Finally
+            If conn IsNot Nothing Then conn.Close()
         End Try
     End Sub
 
