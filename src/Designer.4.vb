@@ -284,7 +284,7 @@ Partial Public Class Designer
         If WSS.WSF.f_id > 0 Then
             save_layout()
         Else
-            save_layout_as(False)
+            save_layout_as(WSS.WSF.title = "")
         End If
     End Sub
 
