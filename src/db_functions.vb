@@ -785,8 +785,8 @@ Module db_functions
 	End Function
 
 	Public Function AddNew_Record(ByVal table As String, ByVal arr As ArrayList) As Boolean
+		Dim con As New OleDbConnection(WSS.connstring)
 		Try
-			Dim con As New OleDbConnection(WSS.connstring)
 			Dim cmd As New OleDbCommand
 			con.ConnectionString = WSS.connstring
 			con.Open()
@@ -811,6 +811,8 @@ Module db_functions
 			MsgBox(table & vbCr & ex.Message & vbCr & ex.StackTrace, _
 			  MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, _
 			  "Fehler: Neu Eintrag " & table)
+		Finally
+			con.Close()
 		End Try
 
 	End Function
@@ -1104,6 +1106,7 @@ Module db_functions
 			dr = SQLcommand.ExecuteReader(CommandBehavior.CloseConnection)
 		Catch ex As Exception
 			MsgBox(ex.StackTrace & vbCr & ex.Message & vbCr & "pfad= " & WSS.AccessDB & vbCr & "sql= " & sql, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Fehler: SQL Abfrage")
+			DBconnection.Close()
 			Return dr
 		Finally
 			SQLcommand = Nothing
