@@ -148,6 +148,13 @@ Public Class BerichtTests
         Assert.True(ed.do_save(True))
         ed.Dispose()
         Assert.Equal("", Abfrage("select Datum1 from BERICHT_" & f_id & " where BID = ?", WSS.WSC.BID))
+        Abfrage("update BERICHT_" & f_id & " set Datum1 = 'unbekannt' where BID = ?", WSS.WSC.BID)
+        Get_Cross_info(WSS.WSC.CR_ID) : Get_Formular_info(f_id)
+        Mit_Dialogen(Sub()
+                         ed = Editor(False, False)
+                         Assert.True(ed.do_save(False))
+                     End Sub)
+        ed.Dispose()
     End Sub
 
     <Fact> Public Sub E8_leeres_Pflichtfeld_verhindert_das_Speichern()
@@ -156,6 +163,10 @@ Public Class BerichtTests
         ed.Dispose()
         ed = Editor(True, False, "Befund", "")
         Assert.Equal(1, ed.check_empty_fields())
+        ed.Dispose()
+        Get_Cross_info(Neuer_Bericht()) : Get_Formular_info(WSS.WSC.f_id)
+        ed = Editor(False, False, "")
+        Mit_Dialogen(Sub() Assert.False(CBool(ed.ask_save())), Sub(d) d.DialogResult = DialogResult.Yes)
         ed.Dispose()
     End Sub
 

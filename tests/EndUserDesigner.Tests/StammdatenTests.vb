@@ -48,6 +48,11 @@ Public Class StammdatenTests
         Assert.Equal(New String() {"Feld Name ist leer"}, Mit_Dialogen(Sub() f.cmd_ok_Click(Nothing, Nothing)))
         f.txt_name.Text = "Schmidt" : f.txt_telefon.Text = " "
         Assert.Equal(New String() {"Feld Telefon ist leer"}, Mit_Dialogen(Sub() f.cmd_ok_Click(Nothing, Nothing)))
+        Sqlite(WSS.AccessDB, "CREATE TRIGGER voll BEFORE INSERT ON T_DOCTORS BEGIN SELECT RAISE(ABORT, 'voll'); END;")
+        f.txt_telefon.Text = "030 1"
+        f.Show()
+        Mit_Dialogen(Sub() f.cmd_ok_Click(Nothing, Nothing))
+        Assert.True(f.Visible)
         Assert.Equal("1", one_shot_query("select count(*) from T_DOCTORS"))
     End Sub
 

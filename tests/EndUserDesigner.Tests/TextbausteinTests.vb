@@ -35,6 +35,13 @@ Public Class TextbausteinTests
         Assert.Equal(WSS.node_status(2), wurzel.Nodes(0).ForeColor.ToArgb)
         db_functions.search_code(g.TreeView1, "h1", g.ht)
         Assert.Same(wurzel.Nodes(0), g.TreeView1.SelectedNode)
+        Dim erster As Integer = WSS.TXB.ID
+        WSS.TXB.ID = 0
+        Aufruf(f, "do_save")
+        Mit_Dialogen(Sub() Aufruf(f, "TXBLoad_click", Nothing, EventArgs.Empty), Sub(d)
+                                                                                    If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
+                                                                                End Sub)
+        Assert.Equal(erster, WSS.TXB.ID)
     End Sub
 
     <Fact> Public Sub Rueckgaengig_und_Wiederholen()

@@ -62,6 +62,11 @@ Public Class VerwaltungTests
         Assert.Equal(New String() {"Die Wiederherstellung wurde erfolgreich durchgeführt. Die Anwendung wird jetzt beendet."}, _
                      Mit_Dialogen(Sub() Assert.True(DB_Backup_Restore.DB_Restore(frm)), zip))
         Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1"))
+        Dim daten As Byte() = File.ReadAllBytes(Path.Combine(ordner, "sicherung.zip"))
+        ReDim Preserve daten(daten.Length \ 2)
+        File.WriteAllBytes(Path.Combine(ordner, "kaputt.zip"), daten)
+        Mit_Dialogen(Sub() Assert.False(DB_Backup_Restore.DB_Restore(frm)), Antwort(Path.Combine(ordner, "kaputt.zip")))
+        Mit_Dialogen(Sub() Assert.Equal("Mustermann", one_shot_query("select name from T_PATIENTS where ID = 1")))
     End Sub
 
     <Fact> Public Sub Sicherung_oeffnet_im_DB_Ordner_und_lehnt_die_offene_Datenbank_ab()
