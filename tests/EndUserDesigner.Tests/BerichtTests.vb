@@ -92,7 +92,7 @@ Public Class BerichtTests
         Return a.Text & "|" & b.Text
     End Function
 
-    <Fact> Public Sub R1_neuer_Bericht_wird_gespeichert_und_gezaehlt()
+    <Fact> Public Sub Neuer_Bericht_wird_gespeichert_und_gezaehlt()
         Dim cr_id As Integer = Neuer_Bericht()
         Assert.Equal("Lunge frei belüftet.|Ruhe", Gespeicherte_Texte(cr_id))
         Assert.Equal(2, WSS.WSC.patient_id)
@@ -101,7 +101,7 @@ Public Class BerichtTests
         Assert.Equal("1", one_shot_query("select BERICHTE from T_BCOUNTER"))
     End Sub
 
-    <Fact> Public Sub R2_Bericht_bearbeiten_zeigt_und_speichert_die_Texte()
+    <Fact> Public Sub Bericht_bearbeiten_zeigt_und_speichert_die_Texte()
         Dim cr_id As Integer = Neuer_Bericht()
         Get_Cross_info(cr_id) : Get_Formular_info(WSS.WSC.f_id)
         Dim ed As B_Editor_2 = Editor(False, False)
@@ -114,7 +114,7 @@ Public Class BerichtTests
         Assert.Equal("1", one_shot_query("select count(*) from T_CROSS where ID > 0"))
     End Sub
 
-    <Fact> Public Sub R3_Vorlage_wird_neuer_Bericht()
+    <Fact> Public Sub Vorlage_wird_neuer_Bericht()
         Dim alt As Integer = Neuer_Bericht()
         Get_Cross_info(alt) : Get_Formular_info(WSS.WSC.f_id)
         Dim ed As B_Editor_2 = Editor(False, True)
@@ -125,7 +125,7 @@ Public Class BerichtTests
         Assert.Equal("2", one_shot_query("select BERICHTE from T_BCOUNTER"))
     End Sub
 
-    <Fact> Public Sub E5_Textbaustein_wird_fuer_das_Feld_geladen()
+    <Fact> Public Sub Textbaustein_wird_fuer_das_Feld_geladen()
         For Each text As String In New String() {"Lunge frei.", "Lunge frei.."}
             Dim id As Integer = Textbaustein_anlegen(text)
             Dim datei As String = Path.GetTempFileName()
@@ -139,7 +139,7 @@ Public Class BerichtTests
         ed.Dispose()
     End Sub
 
-    <Fact> Public Sub E4_unberuehrtes_Datum_bleibt_leer()
+    <Fact> Public Sub Unberuehrtes_Datum_bleibt_leer()
         Dim rpt As New ActiveReport
         rpt.Sections(1).Controls.Add(New DataDynamics.ActiveReports.TextBox With {.Name = "Datum1", .Tag = "#GETD#Aufnahmedatum", .Text = "15.12.2026"})
         f_id = AddNew_Formular(rpt, 1, "Aufnahme", 1, 1)
@@ -157,7 +157,7 @@ Public Class BerichtTests
         ed.Dispose()
     End Sub
 
-    <Fact> Public Sub E8_leeres_Pflichtfeld_verhindert_das_Speichern()
+    <Fact> Public Sub Leeres_Pflichtfeld_verhindert_das_Speichern()
         Dim ed As B_Editor_2 = Editor(True, False, "", "Ruhe")
         Assert.Equal(2, ed.check_empty_fields())
         ed.Dispose()
@@ -170,7 +170,7 @@ Public Class BerichtTests
         ed.Dispose()
     End Sub
 
-    <Fact> Public Sub E7_Vollbild_gibt_der_Vorschau_die_Breite()
+    <Fact> Public Sub Vollbild_gibt_der_Vorschau_die_Breite()
         Dim ed As B_Editor_2 = Editor(True, False, "Befund")
         Dim vorschau As Control = ed.Controls.Find("pan_right", True)(0)
         Dim schmal As Integer = vorschau.Width
@@ -180,7 +180,7 @@ Public Class BerichtTests
         ed.Dispose()
     End Sub
 
-    <Fact> Public Sub R6_R7_Status_aendern_und_loeschen()
+    <Fact> Public Sub Status_aendern_und_loeschen()
         Dim cr_id As Integer = Neuer_Bericht()
         Dim haupt As New FrmMain
         Get_Cross_info(cr_id)
@@ -191,7 +191,7 @@ Public Class BerichtTests
         haupt.Dispose()
     End Sub
 
-    <Fact> Public Sub R7_Rechtsklick_behaelt_die_Auswahl_und_loescht_beide()
+    <Fact> Public Sub Rechtsklick_behaelt_die_Auswahl_und_loescht_beide()
         Dim ids() As Integer = {Neuer_Bericht(), Neuer_Bericht()}
         Dim haupt As New FrmMain
         Aufruf(haupt, "init_benutzer")
@@ -209,7 +209,7 @@ Public Class BerichtTests
         f.Dispose()
     End Sub
 
-    <Fact> Public Sub E8_Freigeben_nur_mit_Recht_BF()
+    <Fact> Public Sub Freigeben_nur_mit_Recht_BF()
         For Each bf As Boolean In New Boolean() {True, False}
             WSS.BEN.BF = bf
             WSS.WSC.status = 1
@@ -222,7 +222,7 @@ Public Class BerichtTests
         Next
     End Sub
 
-    <Fact> Public Sub R8_Einstellungen_speichern_NFB()
+    <Fact> Public Sub Einstellungen_speichern_NFB()
         Dim f As New frm_Einstellungen
         f.Show()
         Application.DoEvents()
@@ -231,7 +231,7 @@ Public Class BerichtTests
         Assert.Equal("True", one_shot_query("select NFB from T_GLOBALS"))
     End Sub
 
-    <Fact> Public Sub R5_Drucken_nicht_freigegeben_nur_mit_NFB_und_Freigeben_nur_mit_BF()
+    <Fact> Public Sub Drucken_nicht_freigegeben_nur_mit_NFB_und_Freigeben_nur_mit_BF()
         Get_Cross_info(Neuer_Bericht())
         For Each fall As Object() In New Object() {New Object() {False, True, "btn_5", 0}, New Object() {True, True, "btn_5", 1}, New Object() {True, False, "btn_6", 0}}
             Abfrage("UPDATE T_GLOBALS SET NFB = ?", fall(0))
@@ -248,7 +248,7 @@ Public Class BerichtTests
         Assert.Equal("1", Abfrage("select status from T_CROSS where ID = ?", WSS.WSC.CR_ID))
     End Sub
 
-    <Fact> Public Sub R1_Demoversion_sperrt_ab_50_Berichten()
+    <Fact> Public Sub Demoversion_sperrt_ab_50_Berichten()
         sql_cmd("UPDATE T_BCOUNTER SET BERICHTE = 50")
         Dim haupt As New FrmMain
         Dim gesehen As List(Of String) = Mit_Dialogen(Sub() Aufruf(haupt, "Call_Report_Editor", True))
@@ -257,7 +257,7 @@ Public Class BerichtTests
         Assert.DoesNotContain("B_Editor_2", gesehen)
     End Sub
 
-    <Fact> Public Sub E6_Text_Korrektur_mit_Word()
+    <Fact> Public Sub Text_Korrektur_mit_Word()
         Dim ed As B_Editor_2 = Editor(True, False, "Lunge frei")
         Assert.Equal(New String() {"Korrektur beendet"}, Mit_Dialogen(AddressOf ed.text_korrektur))
         Assert.Equal("Lunge frei", ed.current_usercontrol.richtext.Text)
