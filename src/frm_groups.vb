@@ -86,7 +86,7 @@ Public Class frm_groups
             row_index = datagrid.SelectedItems(0).Position
             ' Single quotes are doubled so the name stays one SQL literal. For example, O'Brien is
             ' written as O''Brien.
-            sql_query = "update T_DESCGROUP set DESC_GROUP = '" & Replace(new_text, "'", "''") & "' WHERE ID =" & CType(group_id, Integer)
+            sql_query = "update T_DESCGROUP set DESC_GROUP = '" & Replace(new_text, "'", "''") & "' WHERE ID =" & group_id
             sql_cmd(sql_query, False)
             grid_refresh()
             datagrid.MoveToRowIndex(row_index)

@@ -94,7 +94,6 @@ Partial Public Class frm_patients
     End Sub
 
     Function Record_Exists() As Object
-        Dim scal As String
         Dim sql As String
 
         ' Single quotes are doubled to stay inside the SQL literal, so O'Neil is sent as
@@ -109,8 +108,7 @@ Partial Public Class frm_patients
             sql = sql & " AND datum = cdate('" & Me.calendar.Value & "')"
         End If
 
-        scal = one_shot_query(sql, False)
-        Return scal
+        Return one_shot_query(sql, False)
 
     End Function
 

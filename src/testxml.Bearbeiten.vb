@@ -219,9 +219,7 @@ Partial Public Class testxml
 					TreeView1.Nodes.Add(ntn)
 				End If
 				TreeView1.EndUpdate()
-				Dim dn As TreeNode
-				dn = ntn
-				sync_hash(ht, dn)
+				sync_hash(ht, ntn)
 				modified = True
 			End If
 			fTreeView.Nodes.Clear()

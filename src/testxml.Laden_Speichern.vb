@@ -201,7 +201,7 @@ Partial Public Class testxml
                 ' serialized.
                 node_text_update()
                 Dim node As TreeNode
-                node = CType(TreeView1.Nodes(0), TreeNode)
+                node = TreeView1.Nodes(0)
                 file = WSS.AppPath & "\" & WSS.TXB.ID.ToString
                 db_functions.Tree_To_XML(node, file, ht)
                 ' ID 0 means the block has no row yet, so it is inserted; otherwise the existing
@@ -236,7 +236,7 @@ Partial Public Class testxml
                 SFD.Filter = "XML Datei | *.xml"
                 SFD.ShowDialog()
                 If SFD.FileName <> "" Then
-                    node = CType(TV.Nodes(0), TreeNode)
+                    node = TV.Nodes(0)
                     db_functions.Tree_To_XML(node, SFD.FileName, ht)
                     Me.Text = SFD.FileName
                     ' Only modified is cleared here, so a touched editor still asks to save on
@@ -428,7 +428,7 @@ Partial Public Class testxml
             tot_nodes = 1
             content_nodes = 0
             structure_nodes = 0
-            rootNode = CType(TreeView1.Nodes(0), TreeNode)
+            rootNode = TreeView1.Nodes(0)
             If rootNode.NodeFont.Bold = True Then
                 structure_nodes = structure_nodes + 1
             Else
@@ -649,7 +649,7 @@ Partial Public Class testxml
         ' Split leaves a trailing empty element, so the loop starts at UBound - 1 and walks back.
         ' Leaf "c" under content node "b", bold "s" and root "a" gives "a/b/c/".
         sep_s = "!#!"
-        t_node = CType(TreeView1.SelectedNode, TreeNode)
+        t_node = TreeView1.SelectedNode
         sb.Append((t_node.Text & sep_s))
 
         t_node = t_node.Parent
