@@ -704,7 +704,7 @@ Partial Public Class B_Editor_2
             Dim node As New node_ex()
             node.Text = rpt_txb.Name
             node.node_text = rpt_txb.Tag
-            node.node_icon = 0 ' ARTextBox
+            node.node_icon = tree_icon.icon_text ' ARTextBox
             tv_fields.Nodes.Add(node)
             ' GetNodeCount(False) counts top-level nodes only, so nodeid - 1 is the node just
             ' added.

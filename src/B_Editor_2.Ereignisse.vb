@@ -361,11 +361,10 @@ Partial Public Class B_Editor_2
 
     Sub handle_checkbox_changed(ByVal checked As Boolean)
         If checked Then
-            ' 1 and 3 are tree_icon.icon_checkbox and icon_checkbox_empty. The selected image is
-            ' kept equal, so the icon does not change on selection.
-            Me.tv_ctrls.SelectedNode.ImageIndex = 1
+            ' The selected image is kept equal, so the icon does not change on selection.
+            Me.tv_ctrls.SelectedNode.ImageIndex = tree_icon.icon_checkbox
         Else
-            Me.tv_ctrls.SelectedNode.ImageIndex = 3
+            Me.tv_ctrls.SelectedNode.ImageIndex = tree_icon.icon_checkbox_empty
         End If
         Me.tv_ctrls.SelectedNode.SelectedImageIndex = Me.tv_ctrls.SelectedNode.ImageIndex
     End Sub

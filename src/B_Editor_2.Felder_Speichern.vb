@@ -24,7 +24,7 @@ Partial Public Class B_Editor_2
             Dim node As New node_ex
             node.Text = c.Name
             node.node_text = c.Tag
-            node.node_icon = 2
+            node.node_icon = tree_icon.icon_date
             '---------------------------
             Me.tv_fields.Nodes.Add(node)
             Dim my_count As Integer
@@ -80,7 +80,7 @@ Partial Public Class B_Editor_2
             Dim node As New node_ex
             node.Text = c.Name
             node.node_text = c.Tag
-            node.node_icon = 1
+            node.node_icon = tree_icon.icon_checkbox
             '-----------------------
             Me.tv_fields.Nodes.Add(node)
             Dim my_count As Integer
