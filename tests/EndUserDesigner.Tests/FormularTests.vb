@@ -190,6 +190,11 @@ Public Class FormularTests
         o.LB1.SelectedIndex = o.LB1.Items.Cast(Of String)().ToList().FindIndex(Function(s) s.EndsWith("##" & id))
         o.btn_move_to.PerformClick()
         Assert.Equal("2", Abfrage("select group_id from T_FORMULAR where F_ID = ?", id))
+        o.CB1.SelectedItem = "Kardiologie"
+        Aufruf(o, "init_combo")
+        Assert.Equal("Kardiologie", o.CB1.SelectedItem)
+        Mit_Dialogen(AddressOf o.rename_group, Antwort("Kardio"))
+        Assert.Equal("Kardio", one_shot_query("select desc_group from T_DESCGROUP where ID = 2"))
         g.datagrid.MoveLast()
         Assert.Contains("Sie enthält ein oder mehrere Berichte", Mit_Dialogen(AddressOf g.btn_delete.PerformClick).Last())
     End Sub
