@@ -16,7 +16,7 @@ Public Class frm_checkbox_def
 
     Private Sub cmd_ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_ok.Click
         If rad_left.Checked = True Then
-            If Not (Me.MyCheckbox.CheckAlignment = ContentAlignment.TopLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.BottomLeft) Then
+            If Not links_ausgerichtet() Then
                 Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft
             End If
         Else
@@ -38,10 +38,14 @@ Public Class frm_checkbox_def
         End If
         ' Any left alignment shows as left and is kept; any other alignment shows as right, and OK
         ' then writes MiddleRight.
-        If Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.TopLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.BottomLeft Then
+        If links_ausgerichtet() Then
             Me.rad_left.Checked = True
         Else
             Me.rad_right.Checked = True
         End If
     End Sub
+
+    Private Function links_ausgerichtet() As Boolean
+        Return Me.MyCheckbox.CheckAlignment = ContentAlignment.TopLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.MiddleLeft OrElse Me.MyCheckbox.CheckAlignment = ContentAlignment.BottomLeft
+    End Function
 End Class
