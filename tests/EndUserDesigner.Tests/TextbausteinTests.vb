@@ -19,6 +19,10 @@ Public Class TextbausteinTests
         Aufruf(f, "node_text_update")
     End Sub
 
+    Private Sub Auswahl_bestaetigen(ByVal d As Form)
+        If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
+    End Sub
+
     <Fact> Public Sub Speichern_und_wieder_laden_gibt_denselben_Baum()
         f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(0)
         Aufruf(f, "set_selected_node_status", "2")
@@ -38,9 +42,7 @@ Public Class TextbausteinTests
         Dim erster As Integer = WSS.TXB.ID
         WSS.TXB.ID = 0
         Aufruf(f, "do_save")
-        Mit_Dialogen(Sub() Aufruf(f, "TXBLoad_click", Nothing, EventArgs.Empty), Sub(d)
-                                                                                    If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
-                                                                                End Sub)
+        Mit_Dialogen(Sub() Aufruf(f, "TXBLoad_click", Nothing, EventArgs.Empty), AddressOf Auswahl_bestaetigen)
         Assert.Equal(erster, WSS.TXB.ID)
     End Sub
 
@@ -108,9 +110,7 @@ Public Class TextbausteinTests
         Aufruf(f, "do_save")
         Dim id As Integer = WSS.TXB.ID
         f.TreeView1.SelectedNode = f.TreeView1.Nodes(0)
-        Mit_Dialogen(AddressOf f.mnu_insert_file.PerformClick, Sub(d)
-                                                                   If TypeOf d Is frm_select Then Aufruf(d, "cmd_ok_Click", Nothing, EventArgs.Empty) Else d.Close()
-                                                               End Sub)
+        Mit_Dialogen(AddressOf f.mnu_insert_file.PerformClick, AddressOf Auswahl_bestaetigen)
         Dim zweig As TreeNode = f.TreeView1.Nodes(0).Nodes(2)
         Assert.Equal("Befund", zweig.Text)
         Assert.Equal("Herz unauffällig", zweig.Nodes(0).Text)
