@@ -228,16 +228,14 @@ Public Class F_DEF_2
 
     Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         ' Cells(0) is the check column inserted at index 0 in gridex_init.
-        change_background(e.Row.Cells(0).Value)
+        change_background(e.Row.Cells(0).Value, e.Row)
     End Sub
 
-    Private Sub change_background(ByVal value As Boolean)
-        Dim row As DataRow = dt.Rows(GridEX1.SelectedItems(0).Position)
-
+    Private Sub change_background(ByVal value As Boolean, ByVal row As Janus.Windows.GridEX.GridEXRow)
         If value Then
-            GridEX1.GetRow(GridEX1.SelectedItems(0).Position).RowStyle = GridEX1.FormatStyles("selected")
+            row.RowStyle = GridEX1.FormatStyles("selected")
         Else
-            GridEX1.GetRow(GridEX1.SelectedItems(0).Position).RowStyle = GridEX1.FormatStyles("unselected")
+            row.RowStyle = GridEX1.FormatStyles("unselected")
         End If
     End Sub
 
@@ -246,7 +244,7 @@ Public Class F_DEF_2
 
         Select Case e.Column.EditType
             Case Janus.Windows.GridEX.EditType.CheckBox
-                change_background(GridEX1.GetValue(e.Column.Index))
+                change_background(GridEX1.GetValue(e.Column.Index), GridEX1.GetRow(GridEX1.SelectedItems(0).Position))
             Case Janus.Windows.GridEX.EditType.DropDownList
                 GridEX1.Refresh()
         End Select
