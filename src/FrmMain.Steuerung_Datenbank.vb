@@ -302,6 +302,7 @@ Partial Public Class FrmMain
         Dim id, sql_cmd As String
         ' Every selected row is updated, in any view, and the first selected ID is returned so the
         ' refresh selects it again.
+        If datagrid.SelectedItems.Count = 0 Then Exit Function
         For Each row As Object In datagrid.SelectedItems
             id = row.GetRow.Cells(0).Text
             ' The update always targets t_formular, whatever data type is shown.

@@ -64,6 +64,11 @@ Public Class FormularTests
         f.Show()
         Assert.Equal(2, f.cmb_beh.SelectedIndex)
         Assert.Equal("5", f.F_DEF_2.GridEX1.GetRows().Single(Function(r) r.Cells("check").Value = True).Cells("TXB").Value)
+        Dim dgv As DataGridView = f.F_DEF_2.GridEX1.Controls.OfType(Of DataGridView)().Single()
+        dgv.DrawToBitmap(New Drawing.Bitmap(dgv.Width, dgv.Height), dgv.ClientRectangle)
+        For Each zeile In f.F_DEF_2.GridEX1.GetRows()
+            Assert.Same(f.F_DEF_2.GridEX1.FormatStyles(If(zeile.Cells("check").Value, "selected", "unselected")), zeile.RowStyle)
+        Next
         d.Dispose()
     End Sub
 
@@ -167,11 +172,13 @@ Public Class FormularTests
     End Sub
 
     <Fact> Public Sub Favorit_entfernen_ueber_die_Liste()
-        Dim id As Integer = Neues_Formular()
-        Assert.Equal("1", Abfrage("select count(*) from T_FORMULAR where favoriten = true and F_ID = ?", id))
         Dim m As New FrmMain
         Aufruf(m, "init_benutzer")
         m.TreeView1.SelectedNode = m.TreeView1.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Formulare")
+        Aufruf(m, "handle_treeview")
+        Aufruf(m, "do_buttonbar_action", 7)
+        Dim id As Integer = Neues_Formular()
+        Assert.Equal("1", Abfrage("select count(*) from T_FORMULAR where favoriten = true and F_ID = ?", id))
         Aufruf(m, "handle_treeview")
         Aufruf(m, "do_buttonbar_action", 8)
         Assert.Equal("0", Abfrage("select count(*) from T_FORMULAR where favoriten = true and F_ID = ?", id))
