@@ -95,9 +95,7 @@ Public Class db_file
             End With
             kgDA.Update(kgDS, "txb")
             kgDA.Dispose()
-            SQL = "select MAX(ID) from T_TXB"
-            Dim ID As String = db_functions.one_shot_query(SQL, False)
-            SQL = "update T_ZUORDNUNG set ID = " & ID & " where ID = 0"
+            SQL = "update T_ZUORDNUNG set ID = " & WSS.TXB.ID & " where ID = 0"
             db_functions.sql_cmd(SQL, False)
         Catch ex As Exception
             MsgBox((SQL & Chr(13) & ex.Message & Chr(13) & ex.StackTrace), MsgBoxStyle.Exclamation, "Fehler: Datenbank textbaustein speichern")

@@ -44,6 +44,9 @@ Public Class TextbausteinTests
         Aufruf(f, "do_save")
         Mit_Dialogen(Sub() Aufruf(f, "TXBLoad_click", Nothing, EventArgs.Empty), AddressOf Auswahl_bestaetigen)
         Assert.Equal(erster, WSS.TXB.ID)
+        sql_cmd("insert into T_ZUORDNUNG values (0, ',1,', '')")
+        Aufruf(f, "do_save")
+        Assert.Equal(erster.ToString, one_shot_query("select ID from T_ZUORDNUNG"))
     End Sub
 
     <Fact> Public Sub Rueckgaengig_und_Wiederholen()
