@@ -3,6 +3,7 @@ Public Class frm_doctors
     Public neu As Boolean 'Neu?
     Private Const TABLE = "T_DOCTORS"
     Private save_failed As Boolean
+    Private typ_ids As New ArrayList
 
     Public Sub stammdaten_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sql As String
@@ -11,6 +12,11 @@ Public Class frm_doctors
 
         ' Lookup Desctype
         fill_object_with_values(cmb_typ, "select description from t_desctyp order by description")
+        Dim dr As OleDb.OleDbDataReader = sql_query("select ID from t_desctyp order by description", Nothing)
+        While dr.Read
+            typ_ids.Add(CInt(dr.GetValue(0)))
+        End While
+        dr.Close()
         ' Index 1 needs at least two rows in t_desctyp, otherwise this throws.
         cmb_typ.SelectedIndex = 1
         If neu = True Then
@@ -106,9 +112,8 @@ Public Class frm_doctors
         arr.Add(DBNull.Value)
         arr.Add(DBNull.Value)
 
-        ' The list position itself is stored as the type, and fill_fields reads typ_id back as a
-        ' SelectedIndex, so it is a position in the description-sorted list, not a t_desctyp key.
-        arr.Add(cmb_typ.SelectedIndex)
+        ' The t_desctyp key of the chosen list position is stored as the type.
+        arr.Add(typ_ids(cmb_typ.SelectedIndex))
 
     End Sub
 
@@ -141,7 +146,7 @@ Public Class frm_doctors
                 If reader("typ_id") Is DBNull.Value Then
                     cmb_typ.SelectedIndex = 1
                 Else
-                    cmb_typ.SelectedIndex = CInt(reader("typ_id").ToString)
+                    cmb_typ.SelectedIndex = typ_ids.IndexOf(CInt(reader("typ_id").ToString))
                 End If
 
 
