@@ -176,12 +176,16 @@ Public Class frm_select
             Case "T_DOCTORS"
 
                 form_to_call = New frm_doctors()
+
+            Case "T_BENUTZER"
+
+                form_to_call = New Frm_Benutzer()
         End Select
 
         If form_to_call Is Nothing Then Exit Sub
 
         'Pass form parameters and call form
-        form_to_call.neu = True
+        If TypeOf form_to_call Is Frm_Benutzer Then form_to_call.neue = True Else form_to_call.neu = True
         form_to_call.ShowDialog()
 
 
@@ -446,10 +450,14 @@ Public Class frm_select
                     Case "T_DOCTORS"
 
                         form_to_call = New frm_doctors()
+
+                    Case "T_BENUTZER"
+
+                        form_to_call = New Frm_Benutzer()
                 End Select
 
                 'Pass form parameters and call form
-                form_to_call.id = selected_id
+                If TypeOf form_to_call Is Frm_Benutzer Then form_to_call.TEMP_BEN.ID = selected_id Else form_to_call.id = selected_id
                 form_to_call.ShowDialog()
 
                 grid_refresh()

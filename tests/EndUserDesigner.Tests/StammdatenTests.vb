@@ -26,16 +26,17 @@ Public Class StammdatenTests
     End Function
 
     <Fact> Public Sub Empfaenger_anlegen_und_bearbeiten_mit_Typ()
+        sql_cmd("insert into T_DESCTYP values (3, 'Apotheke')")
         Dim f As New frm_doctors With {.neu = True}
         f.stammdaten_Load(Nothing, Nothing)
         f.txt_name.Text = "Schmidt" : f.txt_telefon.Text = "030 1"
-        f.cmb_typ.SelectedIndex = 2
+        f.cmb_typ.SelectedItem = "Sonstige"
         f.cmd_ok_Click(Nothing, Nothing)
         Dim id As Integer = CInt(one_shot_query("select ID from T_DOCTORS where name = 'Schmidt' and aktiv = 1"))
         Assert.Equal("Sonstige", Abfrage("select T_DESCTYP.DESCRIPTION from T_DOCTORS LEFT JOIN T_DESCTYP ON T_DOCTORS.TYP_ID = T_DESCTYP.ID where T_DOCTORS.ID = ?", id))
         Dim g As New frm_doctors With {.id = id, .neu = False}
         g.stammdaten_Load(Nothing, Nothing)
-        Assert.Equal(2, g.cmb_typ.SelectedIndex)
+        Assert.Equal("Sonstige", g.cmb_typ.SelectedItem)
         g.txt_ort.Text = "Berlin"
         g.cmd_ok_Click(Nothing, Nothing)
         Assert.Equal("Berlin|030 1", Abfrage("select ort || '|' || tel from T_DOCTORS where ID = ?", id))
@@ -107,6 +108,25 @@ Public Class StammdatenTests
         Assert.Equal("Benutzer: mueller (Dr. Mueller)", m.StatusBar1.Text)
         m = Angemeldet(1)
         Assert.True(m.mnu_benutzer_verwaltung.Enabled And m.mnu_berichte_einstellungen.Enabled)
+    End Sub
+
+    <Fact> Public Sub Benutzerverwaltung_legt_an_und_bearbeitet_im_Benutzerdialog()
+        Dim s As New frm_select With {.table = "T_BENUTZER", .show_select_button = False}
+        s.Show()
+        Mit_Dialogen(AddressOf s.cmd_new.PerformClick, Sub(d)
+                                                         Dim b As Frm_Benutzer = d
+                                                         b.radio_autor.Checked = True
+                                                         b.txt_kurzname.Text = "meier" : b.txt_name.Text = "Dr. Meier"
+                                                         b.btn_ok.PerformClick()
+                                                     End Sub)
+        Dim id As Integer = CInt(one_shot_query("select ID from T_BENUTZER where kurzname = 'meier'"))
+        s.datagrid.MoveTo(s.datagrid.GetRows().Single(Function(r) r.Cells(0).Value = id).Position)
+        Mit_Dialogen(AddressOf s.cmd_update.PerformClick, Sub(d)
+                                                            Dim b As Frm_Benutzer = d
+                                                            b.txt_name.Text = "Dr. Meier-Lang"
+                                                            b.btn_ok.PerformClick()
+                                                        End Sub)
+        Assert.Equal("Dr. Meier-Lang", Abfrage("select name from T_BENUTZER where ID = ?", id))
     End Sub
 
     <Fact> Public Sub Gezogene_Spaltenbreite_bleibt_beim_naechsten_Besuch()
