@@ -53,9 +53,8 @@ Public Class spell_check
                 objWord.WindowState = 1
                 objWord.visible = False
                 Application.DoEvents()
+                objTempDoc.CheckSpelling()
             Else
-                ' Only the grammar path opens a check; spell-only just returns the text as Word
-                ' holds it.
                 objTempDoc.CheckGrammar()
             End If
 

@@ -140,6 +140,9 @@ Namespace Global.Microsoft.Office.Interop.Word
         Public Sub CheckGrammar()
         End Sub
 
+        Public Sub CheckSpelling()
+        End Sub
+
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
             mApp.Documents.Items.Remove(Me)
         End Sub
