@@ -121,7 +121,7 @@ Module WSS
     Public report_path = AppPath & "\Reports\"
     Public rep_table As String
     Public Sub set_connstring()
-        connstring = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=sa;data source=sqlhost.example;Initial Catalog=pubs;"
+        connstring = "Provider=SQLOLEDB.1;Persist Security Info=False;Integrated Security=SSPI;data source=sqlhost.example;Initial Catalog=pubs;"
     End Sub
 
     Public Enum rep_field
