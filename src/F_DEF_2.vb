@@ -244,7 +244,7 @@ Public Class F_DEF_2
 
         Select Case e.Column.EditType
             Case Janus.Windows.GridEX.EditType.CheckBox
-                change_background(GridEX1.GetValue(e.Column.Index), GridEX1.GetRow(GridEX1.SelectedItems(0).Position))
+                change_background(GridEX1.GetValue(e.Column.Index), GridEX1.SelectedItems(0).GetRow)
             Case Janus.Windows.GridEX.EditType.DropDownList
                 GridEX1.Refresh()
         End Select
